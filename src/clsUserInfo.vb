@@ -382,7 +382,7 @@ Friend Class clsUserInfo
             TodayDate = Today
             CenturyYY = Year(TodayDate)
             MM = Month(TodayDate)
-            DD = Day(TodayDate)
+            DD = DateAndTime.Day(TodayDate)
 
             ' すでに誕生日を過ぎていれば必要量１を加える
             Age = CenturyYY - Int(CDbl(BirthYear)) - 1

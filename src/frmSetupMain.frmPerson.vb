@@ -287,7 +287,7 @@ Partial Friend Class frmSetupMain
         ' to CAPTION1. The list must hold at least 30 items, which RestoreComments provides.
         For intIndex = 1 To 30
             strItem = lstComments.Items.Item(intIndex - 1)
-            WriteProfileStr(strEntry, "CLIP", "CAPTION" & CStr(intIndex), strItem, "")
+            Module1.WriteProfileStr(strEntry, "CLIP", "CAPTION" & CStr(intIndex), strItem, "")
         Next intIndex
     End Sub
     '================================================================================
@@ -301,7 +301,7 @@ Partial Friend Class frmSetupMain
         lstComments.Items.Clear()
         For intIndex = 1 To 30
             ' Missing keys load as "", so the list always has 30 entries.
-            strItem = GetProfileStr(strEntry, "CLIP", "CAPTION" & CStr(intIndex), "")
+            strItem = Module1.GetProfileStr(strEntry, "CLIP", "CAPTION" & CStr(intIndex), "")
             lstComments.Items.Add(strItem)
         Next intIndex
         ' Selecting the first entry raises SelectedIndexChanged, which loads it into the edit box.
