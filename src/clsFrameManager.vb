@@ -256,7 +256,7 @@ NextFrameLoop:
         frLen = GetFramesLength(doc)
 
         If frLen > 0 Then
-            c = GetDoc(doc, frDocs(0), 100)
+            c = GetDoc(doc, frDocs, 100)
             For i As Integer = 1 To c
                 d = frDocs(i - 1)
                 If Not IsNothing(d) Then

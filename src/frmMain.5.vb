@@ -117,7 +117,7 @@ Partial Class frmMain
     Public Sub Flash()
 
     End Sub
-    Private Sub objShellWindows_WindowRegistered(ByVal lCookie As Integer)
+    Private Sub objShellWindows_WindowRegistered(ByVal lCookie As Integer) Handles objShellWindows.WindowRegistered
         '有効ならば入力ブラウザの位置を設定する
         Dim Positioned As Boolean = False
 
@@ -133,7 +133,7 @@ Partial Class frmMain
             End With
         End If
     End Sub
-    Private Sub objShellWindows_WindowRevoked(ByVal lCookie As Integer)
+    Private Sub objShellWindows_WindowRevoked(ByVal lCookie As Integer) Handles objShellWindows.WindowRevoked
     End Sub
     Public Function AddBrowser(ByRef orgLink As clsLink, Optional ByVal ChildNoHeader As Boolean = False) As Object
         On Error Resume Next

@@ -77,8 +77,8 @@ Partial Friend Class frmSetupMain
 		Call StoreFrameData()
 		Call StoreAddressFrameData()
 		
-		' Choosing OK in either warning sets mblnRedo and leaves the form open without writing
-		' anything.
+		' Choosing OK in either warning leaves the form open without writing anything. The button
+		' has no DialogResult of its own: the form is closed only here, once the data is saved.
 		If Not CheckVisible Then
 			strV = "表示されるユーザがいません。" & vbCr
 			strV = strV & "ユーザの設定がされていないと自動入力できません。" & vbCr
@@ -86,7 +86,6 @@ Partial Friend Class frmSetupMain
 			strV = strV & "設定しなおしますか？"
 			val_Renamed = MsgBox(strV, MsgBoxStyle.OKCancel)
 			If val_Renamed = MsgBoxResult.OK Then
-				mblnRedo = True
 				Exit Sub
 			End If
 		End If
@@ -100,7 +99,6 @@ Partial Friend Class frmSetupMain
 				If addr.Prefecture = "" Then
 					val_Renamed = MsgBox("住所が設定されていません。設定しますか?", MsgBoxStyle.OKCancel)
 					If val_Renamed = MsgBoxResult.OK Then
-						mblnRedo = True
 						TabControl1.SelectedIndex = 1
 						Exit Sub
 					End If
@@ -120,6 +118,7 @@ Partial Friend Class frmSetupMain
 		Call StoreComments()
 		
 		mblnOk = True
+		Me.DialogResult = System.Windows.Forms.DialogResult.OK
 		Me.Close()
 	End Sub
 	
@@ -581,8 +580,7 @@ Partial Friend Class frmSetupMain
 			If .Name1 <> txtName1.Text Or .Name2 <> txtName2.Text Then
 				.Name1 = txtName1.Text
 				.Name2 = txtName2.Text
-				cmbPerson.Items.RemoveAt(Index)
-				cmbPerson.Items.Insert(Index, Index & " - " & .FullName)
+				cmbPerson.Items(Index) = Index & " - " & .FullName
 			Else
 				.Name1 = txtName1.Text
 				.Name2 = txtName2.Text
@@ -642,8 +640,7 @@ Partial Friend Class frmSetupMain
 			.Address2 = txtAddress2.Text
 			.Address3 = txtAddress3.Text
 			.Address4 = txtAddress4.Text
-			cmbAddressSel.Items.RemoveAt(Index)
-			cmbAddressSel.Items.Insert(Index, Index & " - " & .Address)
+			cmbAddressSel.Items(Index) = Index & " - " & .Address
 			' Removing and reinserting an item clears the selection in cmbAddress, so the person's
 			' chosen address index is saved and then restored.
 			cipm = cmbAddress.SelectedIndex

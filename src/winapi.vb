@@ -3,37 +3,49 @@
 ''' the system code page can be lost.
 ''' </summary>
 Module winapi
-    Public Declare Function lngTest Lib "absub2005.dll" Alias _
-        "lngTest" (ByVal v As Integer) As Integer
+    ''' <summary>
+    ''' The frames of a document: its FRAME and IFRAME children in document order, each Nothing
+    ''' where it did not load. Anything that is not a document has none.
+    ''' </summary>
+    Private Function mcolFrames(ByVal doc As Object) As List(Of mshtml.HTMLDocumentClass)
+        If TypeOf doc Is mshtml.HTMLDocumentClass Then Return CType(doc, mshtml.HTMLDocumentClass).frames
+        Return New List(Of mshtml.HTMLDocumentClass)
+    End Function
 
     ''' <summary>
-    ''' Without MarshalAs, the Object arguments here and in GD cross as VARIANTs, unlike the
-    ''' IUnknown/IDispatch declarations below.
+    ''' Does nothing; the documents are always current.
     ''' </summary>
-    Public Declare Function GetSubBrowsers Lib "absub2005.dll" Alias _
-        "GetSubBrowsers" (ByRef Browser As Object, ByRef buf As Object, ByVal BufCount As Integer) As Integer
-
-    Public Declare Function RefreshDoc Lib "absub2005.dll" Alias _
-        "RefreshDoc" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IUnknown)> ByRef doc As Object) As Integer
-
-    Public Declare Function GetDoc Lib "absub2005.dll" Alias _
-        "GetDoc" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IUnknown)> ByRef Browser As Object, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> ByRef buf As Object, ByVal BufCount As Integer) As Integer
-
-    Public Declare Function GD Lib "absub2005.dll" Alias _
-        "GD" (ByRef Browser As Object) As Object
-
-    Public Declare Function GetDocArray Lib "absub2005.dll" Alias _
-        "GetDocArray" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IUnknown)> ByRef Browser As Object, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> ByRef buf As Object()) As Integer
+    Public Function RefreshDoc(ByRef doc As Object) As Integer
+        Return 0
+    End Function
 
     ''' <summary>
-    ''' Ten separate ByRef slots, each marshalled as IDispatch. Callers get at most ten documents
-    ''' per call.
+    ''' Writes the frame documents into buf(0), buf(1) ... of the array handed in, at most
+    ''' BufCount of them, and returns how many it wrote.
     ''' </summary>
-    Public Declare Function GetMultiDoc10 Lib "absub2005.dll" Alias _
-        "GetMultiDoc10" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IUnknown)> ByRef Browser As Object, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> ByRef buf0 As Object, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> ByRef buf1 As Object, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> ByRef buf2 As Object, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> ByRef buf3 As Object, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> ByRef buf4 As Object, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> ByRef buf5 As Object, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> ByRef buf6 As Object, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> ByRef buf7 As Object, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> ByRef buf8 As Object, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> ByRef buf9 As Object) As Integer
+    Public Function GetDoc(ByRef Browser As Object, ByRef buf As Object, ByVal BufCount As Integer) As Integer
+        Dim f As List(Of mshtml.HTMLDocumentClass) = mcolFrames(Browser)
+        GetDoc = Math.Min(f.Count, BufCount)
+        For i As Integer = 0 To GetDoc - 1
+            buf(i) = f(i)
+        Next
+    End Function
 
-    Public Declare Function GetFramesLength Lib "absub2005.dll" Alias _
-        "GetFramesLength" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IUnknown)> ByRef Browser As Object) As Integer
+    ''' <summary>
+    ''' Ten separate ByRef slots, so callers get at most ten documents per call. The return value
+    ''' is the full frame count.
+    ''' </summary>
+    Public Function GetMultiDoc10(ByRef Browser As Object, ByRef buf0 As Object, ByRef buf1 As Object, ByRef buf2 As Object, ByRef buf3 As Object, ByRef buf4 As Object, ByRef buf5 As Object, ByRef buf6 As Object, ByRef buf7 As Object, ByRef buf8 As Object, ByRef buf9 As Object) As Integer
+        Dim buf(9) As Object
+        GetDoc(Browser, buf, 10)
+        buf0 = buf(0) : buf1 = buf(1) : buf2 = buf(2) : buf3 = buf(3) : buf4 = buf(4)
+        buf5 = buf(5) : buf6 = buf(6) : buf7 = buf(7) : buf8 = buf(8) : buf9 = buf(9)
+        Return GetFramesLength(Browser)
+    End Function
+
+    Public Function GetFramesLength(ByRef Browser As Object) As Integer
+        Return mcolFrames(Browser).Count
+    End Function
 
     ''' <summary>
     ''' Returns zero on failure, including when the folder already exists.
@@ -52,7 +64,7 @@ Module winapi
     ''' </summary>
     Public Declare Function GetPrivateProfileSectionNames Lib "kernel32" Alias "GetPrivateProfileSectionNamesA" (ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
 
-    Public Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
+    Public Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpApplicationName As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpKeyName As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpString As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpFileName As String) As Integer
     ''' <summary>
     ''' Second declaration of the same export, so 0 can be passed as a null pointer. A null key
     ''' deletes the whole section, and a null value deletes just that key.
