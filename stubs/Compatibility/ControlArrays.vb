@@ -102,8 +102,39 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         End Sub
     End Class
 
-    Public Class ButtonArray
+    ' The typed members every array has: SetIndex, GetIndex and Item over one control type.
+    Public MustInherit Class ControlArray(Of T)
         Inherits BaseControlArray
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal Container As IContainer)
+            MyBase.New(Container)
+        End Sub
+
+        Public Sub SetIndex(ByVal o As T, ByVal Index As Short)
+            BaseSetIndex(o, Index)
+        End Sub
+
+        Public Function GetIndex(ByVal o As T) As Short
+            Return BaseGetIndex(o)
+        End Function
+
+        Default Public ReadOnly Property Item(ByVal Index As Short) As T
+            Get
+                Return CType(BaseGetItem(Index), T)
+            End Get
+        End Property
+
+        Protected Overrides Function GetControlInstanceType() As Type
+            Return GetType(T)
+        End Function
+    End Class
+
+    Public Class ButtonArray
+        Inherits ControlArray(Of Button)
 
         Public Event Click As EventHandler
         Public Event MouseDown As MouseEventHandler
@@ -116,20 +147,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         Public Sub New(ByVal Container As IContainer)
             MyBase.New(Container)
         End Sub
-
-        Public Sub SetIndex(ByVal o As Button, ByVal Index As Short)
-            BaseSetIndex(o, Index)
-        End Sub
-
-        Public Function GetIndex(ByVal o As Button) As Short
-            Return BaseGetIndex(o)
-        End Function
-
-        Default Public ReadOnly Property Item(ByVal Index As Short) As Button
-            Get
-                Return CType(BaseGetItem(Index), Button)
-            End Get
-        End Property
 
         Protected Overrides Sub HookUpControlEvents(ByVal o As Object)
             Dim ctl As Button = CType(o, Button)
@@ -149,14 +166,10 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         Private Sub HandleMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
             RaiseEvent MouseUp(sender, e)
         End Sub
-
-        Protected Overrides Function GetControlInstanceType() As Type
-            Return GetType(Button)
-        End Function
     End Class
 
     Public Class LabelArray
-        Inherits BaseControlArray
+        Inherits ControlArray(Of Label)
 
         Public Sub New()
             MyBase.New()
@@ -165,28 +178,10 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         Public Sub New(ByVal Container As IContainer)
             MyBase.New(Container)
         End Sub
-
-        Public Sub SetIndex(ByVal o As Label, ByVal Index As Short)
-            BaseSetIndex(o, Index)
-        End Sub
-
-        Public Function GetIndex(ByVal o As Label) As Short
-            Return BaseGetIndex(o)
-        End Function
-
-        Default Public ReadOnly Property Item(ByVal Index As Short) As Label
-            Get
-                Return CType(BaseGetItem(Index), Label)
-            End Get
-        End Property
-
-        Protected Overrides Function GetControlInstanceType() As Type
-            Return GetType(Label)
-        End Function
     End Class
 
     Public Class PictureBoxArray
-        Inherits BaseControlArray
+        Inherits ControlArray(Of PictureBox)
 
         Public Sub New()
             MyBase.New()
@@ -195,28 +190,10 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         Public Sub New(ByVal Container As IContainer)
             MyBase.New(Container)
         End Sub
-
-        Public Sub SetIndex(ByVal o As PictureBox, ByVal Index As Short)
-            BaseSetIndex(o, Index)
-        End Sub
-
-        Public Function GetIndex(ByVal o As PictureBox) As Short
-            Return BaseGetIndex(o)
-        End Function
-
-        Default Public ReadOnly Property Item(ByVal Index As Short) As PictureBox
-            Get
-                Return CType(BaseGetItem(Index), PictureBox)
-            End Get
-        End Property
-
-        Protected Overrides Function GetControlInstanceType() As Type
-            Return GetType(PictureBox)
-        End Function
     End Class
 
     Public Class GroupBoxArray
-        Inherits BaseControlArray
+        Inherits ControlArray(Of GroupBox)
 
         Public Sub New()
             MyBase.New()
@@ -225,28 +202,10 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         Public Sub New(ByVal Container As IContainer)
             MyBase.New(Container)
         End Sub
-
-        Public Sub SetIndex(ByVal o As GroupBox, ByVal Index As Short)
-            BaseSetIndex(o, Index)
-        End Sub
-
-        Public Function GetIndex(ByVal o As GroupBox) As Short
-            Return BaseGetIndex(o)
-        End Function
-
-        Default Public ReadOnly Property Item(ByVal Index As Short) As GroupBox
-            Get
-                Return CType(BaseGetItem(Index), GroupBox)
-            End Get
-        End Property
-
-        Protected Overrides Function GetControlInstanceType() As Type
-            Return GetType(GroupBox)
-        End Function
     End Class
 
     Public Class RadioButtonArray
-        Inherits BaseControlArray
+        Inherits ControlArray(Of RadioButton)
 
         Public Event CheckedChanged As EventHandler
 
@@ -258,20 +217,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
             MyBase.New(Container)
         End Sub
 
-        Public Sub SetIndex(ByVal o As RadioButton, ByVal Index As Short)
-            BaseSetIndex(o, Index)
-        End Sub
-
-        Public Function GetIndex(ByVal o As RadioButton) As Short
-            Return BaseGetIndex(o)
-        End Function
-
-        Default Public ReadOnly Property Item(ByVal Index As Short) As RadioButton
-            Get
-                Return CType(BaseGetItem(Index), RadioButton)
-            End Get
-        End Property
-
         Protected Overrides Sub HookUpControlEvents(ByVal o As Object)
             AddHandler CType(o, RadioButton).CheckedChanged, AddressOf HandleCheckedChanged
         End Sub
@@ -279,15 +224,11 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         Private Sub HandleCheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
             RaiseEvent CheckedChanged(sender, e)
         End Sub
-
-        Protected Overrides Function GetControlInstanceType() As Type
-            Return GetType(RadioButton)
-        End Function
     End Class
 
     ' MenuItem is a Component, not a Control; its own Index (the menu position) is left alone.
     Public Class MenuItemArray
-        Inherits BaseControlArray
+        Inherits ControlArray(Of MenuItem)
 
         Public Sub New()
             MyBase.New()
@@ -296,24 +237,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         Public Sub New(ByVal Container As IContainer)
             MyBase.New(Container)
         End Sub
-
-        Public Sub SetIndex(ByVal o As MenuItem, ByVal Index As Short)
-            BaseSetIndex(o, Index)
-        End Sub
-
-        Public Function GetIndex(ByVal o As MenuItem) As Short
-            Return BaseGetIndex(o)
-        End Function
-
-        Default Public ReadOnly Property Item(ByVal Index As Short) As MenuItem
-            Get
-                Return CType(BaseGetItem(Index), MenuItem)
-            End Get
-        End Property
-
-        Protected Overrides Function GetControlInstanceType() As Type
-            Return GetType(MenuItem)
-        End Function
     End Class
 
 End Namespace
