@@ -62,8 +62,10 @@ Friend Class clsFrameInfo
         Items = frmtag.All
         frms = Items.tags("FORM") 'VB互換のネームスペース&デフォルトプロパティを利用。
 
-        ' Each scan replaces the items from the previous one.
+        ' Each scan replaces the items and the renamed tag names from the previous one.
         mHTMLItemsCollection = New Collection
+        mTagNames = New Collection
+        mTagNameTable = New Collection
 
         len_Renamed = frms.length
 

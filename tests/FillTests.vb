@@ -1,0 +1,197 @@
+Imports melvaTec
+
+''' <summary>
+''' Filling web forms through the Internet Explorer stand-in: the palette's Go button, the person
+''' combo, filling as pages load, frames, windows opened later, mailto links and the status line;
+''' then the rules for laying a person's data into the fields of a form.
+''' </summary>
+Public Class FillTests
+    Implements IDisposable
+
+    Private Shared ReadOnly FormFields As String() = {"sei", "mei", "kana_sei", "kana_mei", "year", "month", "day", "sex", "zip1", "zip2", "pref", "address", "tel1", "tel2", "tel3", "email"}
+    Private Shared ReadOnly Taro As String() = {"山田", "太郎", "ヤマダ", "タロウ", "1980", "7", "15", "m", "100", "0001", "13", "千代田区千代田1-1", "03", "1234", "5678", "taro@example.com"}
+    Private Shared ReadOnly Hanako As String() = {"佐藤", "花子", "サトウ", "ハナコ", "1981", "12", "31", "f", "530", "0001", "27", "大阪市北区梅田1-1", "06", "1111", "2222", "hanako@example.jp"}
+
+    Private ReadOnly Browsers As New List(Of Object)
+    Private ReadOnly Passed As New List(Of String)
+
+    Public Sub New()
+        ' A main form left by another test still listens to ShellWindows and would attach to the
+        ' browsers of this one; windows left open (or opened from IE_STANDIN_PAGES) would be attached.
+        For Each f In Application.OpenForms.OfType(Of frmMain)().ToList()
+            f.Close()
+        Next
+        Dim windows As New SHDocVw.ShellWindows
+        Do While windows.Count > 0
+            windows.Item(0).Quit()
+        Loop
+        Sandbox.Reset()
+        SaveSetting("melvatec", "data", "V09Message", "True")
+        ' What Module1.Main sets up before it shows frmMain.
+        If Dic.gdicPrefecture.Count = 0 Then Dic.gsubInitDic()
+        gblnNoHeader = True
+        glngDoEventsCount = 500
+        glngWaitTime = 300
+        For Each t In {typeBirthDate, typeBirthYear, typeBirthMonth, typeBirthDay, typeAge, typeSex, typeMarriage, typeJob, typePref, typeMobileEmail, typeQuiz, typePet, typePresent}
+            typeSelectable(t) = True
+        Next
+        IO.File.WriteAllText(UserDataIniFileName, String.Join(vbLf, {
+            "[USER0]", "Visible=True", "Name1=山田", "Name2=太郎", "NameKana1=やまだ", "NameKana2=たろう",
+            "BirthYear=1980", "BirthMonth=7", "BirthDay=15", "Tel1=03", "Tel2=1234", "Tel3=5678", "Email1=taro", "Email2=example.com",
+            "[USER1]", "Visible=True", "Name1=佐藤", "Name2=花子", "NameKana1=さとう", "NameKana2=はなこ", "Female=True",
+            "BirthYear=1981", "BirthMonth=12", "BirthDay=31", "Tel1=06", "Tel2=1111", "Tel3=2222", "Email1=hanako", "Email2=example.jp", "AddressID=1",
+            "[ADDRESS]", "Zip1=100", "Zip2=0001", "Prefecture=東京都", "Address1=千代田区千代田1-1",
+            "[ADDRESS1]", "Zip1=530", "Zip2=0001", "Prefecture=大阪府", "Address1=大阪市北区梅田1-1"}) & vbLf)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each b In Browsers
+            b.Quit()
+        Next
+        If gfrmFloatMain IsNot Nothing Then gfrmFloatMain.Hide()
+        If Module1.fMainForm IsNot Nothing Then Module1.fMainForm.Close()
+    End Sub
+
+    Private Shared Function PagePath(name As String) As String
+        Return IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "pages", name)
+    End Function
+
+    ''' <summary>Opens a visible browser window, as the user does, and navigates it to url if given.</summary>
+    Private Function OpenBrowser(Optional url As String = Nothing) As Object
+        Dim b = GetObject("", "InternetExplorer.Application")
+        Browsers.Add(b)
+        b.Visible = True
+        If url IsNot Nothing Then b.Navigate(url)
+        Return b
+    End Function
+
+    Private Shared Sub StartProgram()
+        Module1.fMainForm = New frmMain
+        Module1.fMainForm.Show()
+    End Sub
+
+    ''' <summary>The value of the named control; for a radio group, the value of the checked radio.</summary>
+    Private Shared Function Value(doc As Object, name As String) As String
+        Dim item As Object = doc.all.namedItem(name)
+        If TypeName(item) <> "DispHTMLElementCollection" Then Return item.value
+        For Each radio In item
+            If radio.checked Then Return radio.value
+        Next
+        Return ""
+    End Function
+
+    Private Shared Function Values(doc As Object, names As String()) As String()
+        Return names.Select(Function(n) Value(doc, n)).ToArray()
+    End Function
+
+    Private Sub Navigated(URL As String, Flags As Integer, TargetFrameName As String, ByRef PostData As Object, Headers As String, ByRef Cancel As Boolean)
+        Passed.Add(URL)
+    End Sub
+
+    <Fact>
+    Public Sub GoFillsTheFormAndTheComboRefillsItWithAnotherPerson()
+        Dim b = OpenBrowser(PagePath("form.html"))
+        StartProgram()
+        gfrmFloatMain.cmdInput.PerformClick()
+        Assert.Equal(Taro, Values(b.Document, FormFields))
+        gfrmFloatMain.cmbUsers.SelectedIndex = 1
+        Assert.Equal(Hanako, Values(b.Document, FormFields))
+    End Sub
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub PageIsFilledAsItLoadsOnlyInAutoInput(autoInput As Boolean)
+        Dim b = OpenBrowser()
+        StartProgram()
+        If Not autoInput Then gfrmFloatMain.mnuAutoInputMode.PerformClick()
+        b.Navigate(PagePath("form.html"))
+        Assert.Equal(If(autoInput, {"山田", "taro@example.com"}, {"", ""}), Values(b.Document, {"sei", "email"}))
+        If autoInput Then Return
+        gfrmFloatMain.cmdInput.PerformClick()
+        Assert.Equal({"山田", "taro@example.com"}, Values(b.Document, {"sei", "email"}))
+    End Sub
+
+    <Fact>
+    Public Sub FormInAFrameIsFilled()
+        Dim b = OpenBrowser()
+        StartProgram()
+        b.Navigate(PagePath("frames.html"))
+        Assert.Equal({"山田", "taro@example.com"}, Values(b.Document.frames(1), {"sei", "email"}))
+        Assert.Equal("", Value(b.Document.frames(0), "sei"))
+    End Sub
+
+    <Fact>
+    Public Sub WindowOpenedLaterIsAttachedAndGoFillsIt()
+        Dim first = OpenBrowser(PagePath("form.html"))
+        StartProgram()
+        gfrmFloatMain.mnuAutoInputMode.PerformClick()
+        Dim later = OpenBrowser(PagePath("form.html"))
+        Assert.Equal("", Value(later.Document, "sei"))
+        gfrmFloatMain.cmdInput.PerformClick()
+        Assert.Equal({"山田", "taro@example.com"}, Values(later.Document, {"sei", "email"}))
+        Assert.Equal("", Value(first.Document, "sei"))
+    End Sub
+
+    <Fact>
+    Public Sub MailtoIsReissuedWithThePersonInTheBody()
+        Dim b = OpenBrowser()
+        AddHandler CType(b, SHDocVw.WebBrowser_V1).BeforeNavigate, AddressOf Navigated
+        StartProgram()
+        b.Navigate("mailto:x@example.com")
+        Dim url = Assert.Single(Passed)
+        Assert.StartsWith("mailto:x@example.com?subject=Present&body=山田%20太郎(やまだ%20たろう)%20%20|%20男%20|%201980/7/15生", url)
+        Assert.Contains("|%20taro@example.com%20|%20〒100-0001%20千代田区千代田1-1", url)
+        Assert.EndsWith("|%20TEL%2003-1234-5678", url)
+    End Sub
+
+    <Fact>
+    Public Sub StatusLineFollowsTheAutoInputMode()
+        Dim b = OpenBrowser()
+        StartProgram()
+        gfrmFloatMain.mnuAutoInputMode.PerformClick()
+        Assert.Contains("(自動入力停止中...　[Go]ボタンで入力します)", b.StatusText)
+        gfrmFloatMain.mnuAutoInputMode.PerformClick()
+        Assert.Contains("(自動入力モード)", b.StatusText)
+    End Sub
+
+    <Fact>
+    Public Sub GoWithoutABrowserDoesNothing()
+        StartProgram()
+        Ui.Watch(Function(t) DialogResult.OK)
+        gfrmFloatMain.cmdInput.PerformClick()
+        Ui.Pump()
+        Ui.StopWatching()
+        Assert.Empty(Ui.Seen)
+    End Sub
+
+    <Fact>
+    Public Sub GoOnAPageWithoutAFormLeavesItUnchanged()
+        Dim b = OpenBrowser(PagePath("nofill.html"))
+        Dim page As String = b.Document.all(0).outerHTML
+        StartProgram()
+        Ui.Watch(Function(t) DialogResult.OK)
+        gfrmFloatMain.cmdInput.PerformClick()
+        Ui.Pump()
+        Ui.StopWatching()
+        Assert.Empty(Ui.Seen)
+        Assert.Equal(page, b.Document.all(0).outerHTML)
+    End Sub
+
+    ''' <summary>
+    ''' Name and kana in one field or two, zip and phone whole or in parts, e-mail whole or split
+    ''' at @, birthday selects with units and padded values, sex radios labelled by LABEL, and a
+    ''' prefecture select keyed by name.
+    ''' </summary>
+    <Theory>
+    <InlineData("one.html", "name=山田　太郎", "kana=やまだ　たろう", "zip=100-0001", "tel=03-1234-5678", "mail=taro@example.com")>
+    <InlineData("parts.html", "n1=山田", "n2=太郎", "k1=ヤマダ", "k2=タロウ", "z1=100", "z2=0001", "t1=03", "t2=1234", "t3=5678", "m1=taro", "m2=example.com")>
+    <InlineData("choices.html", "y=1980", "m=07", "d=15", "s=m", "p=東京都")>
+    Public Sub FieldsAreFilledByTheirLayout(page As String, ParamArray expected As String())
+        Dim b = OpenBrowser(PagePath(page))
+        StartProgram()
+        gfrmFloatMain.cmdInput.PerformClick()
+        Dim names = expected.Select(Function(e) e.Split("="c)(0))
+        Assert.Equal(expected, names.Select(Function(n) n & "=" & Value(b.Document, n)))
+    End Sub
+End Class
