@@ -449,10 +449,32 @@ Namespace mshtml
         End Function
     End Class
 
-    Public Class HTMLInputElementClass
+    ' INPUT and TEXTAREA: a name and a live value.
+    Public MustInherit Class HTMLValueElement
         Inherits HTMLElementBase
 
         Friend mValue As String = ""
+
+        Public ReadOnly Property name() As String
+            Get
+                Return Attr("name")
+            End Get
+        End Property
+
+        Public Property value() As String
+            Get
+                Return mValue
+            End Get
+            Set(ByVal Value As String)
+                mValue = If(Value, "")
+                mDoc.RaiseChanged()
+            End Set
+        End Property
+    End Class
+
+    Public Class HTMLInputElementClass
+        Inherits HTMLValueElement
+
         Private mChecked As Boolean
 
         ' Checking a radio unchecks the radios of the same name in the same form.
@@ -475,21 +497,6 @@ Namespace mshtml
             End Get
         End Property
 
-        Public ReadOnly Property name() As String
-            Get
-                Return Attr("name")
-            End Get
-        End Property
-
-        Public Property value() As String
-            Get
-                Return mValue
-            End Get
-            Set(ByVal Value As String)
-                mValue = If(Value, "")
-                mDoc.RaiseChanged()
-            End Set
-        End Property
 
         Public Property checked() As Boolean
             Get
@@ -501,13 +508,13 @@ Namespace mshtml
             End Set
         End Property
 
+        ' IE's alias of checked.
         Public Property status() As Boolean
             Get
-                Return mChecked
+                Return checked
             End Get
             Set(ByVal Value As Boolean)
-                SetChecked(Value)
-                mDoc.RaiseChanged()
+                checked = Value
             End Set
         End Property
 
@@ -532,9 +539,7 @@ Namespace mshtml
     End Class
 
     Public Class HTMLTextAreaElementClass
-        Inherits HTMLElementBase
-
-        Friend mValue As String = ""
+        Inherits HTMLValueElement
 
         Public ReadOnly Property type() As String
             Get
@@ -542,21 +547,6 @@ Namespace mshtml
             End Get
         End Property
 
-        Public ReadOnly Property name() As String
-            Get
-                Return Attr("name")
-            End Get
-        End Property
-
-        Public Property value() As String
-            Get
-                Return mValue
-            End Get
-            Set(ByVal Value As String)
-                mValue = If(Value, "")
-                mDoc.RaiseChanged()
-            End Set
-        End Property
 
         Friend Overrides Sub WriteInner(ByVal sb As StringBuilder)
             sb.Append(EscapeText(mValue))
