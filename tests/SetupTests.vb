@@ -94,7 +94,7 @@ Public Class SetupTests
     <Fact>
     Public Sub NoVisibleUserAtStartAsksToRegister()
         IO.File.WriteAllText(UserDataIniFileName, "[USER0]" & vbLf & "Name1=山田" & vbLf)
-        Ui.Watch(Function(t) If(t.StartsWith("情報が登録されていません"), DialogResult.OK, DialogResult.OK),
+        Ui.Watch(Function(t) DialogResult.OK,
                  Sub(f)
                      FillPerson(CType(f, frmSetupMain), "佐藤", "花子", "大阪府")
                      CType(f, frmSetupMain).cmdOK.PerformClick()
