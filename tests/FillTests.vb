@@ -65,11 +65,6 @@ Public Class FillTests
         Return b
     End Function
 
-    Private Shared Sub StartProgram()
-        Module1.fMainForm = New frmMain
-        Module1.fMainForm.Show()
-    End Sub
-
     ''' <summary>The value of the named control; for a radio group, the value of the checked radio.</summary>
     Private Shared Function Value(doc As Object, name As String) As String
         Dim item As Object = doc.all.namedItem(name)

@@ -30,12 +30,6 @@ Public Class SetupTests
         dlg.TabControl1.SelectedIndex = 0
     End Sub
 
-    Private Shared Function StartProgram() As frmMain
-        Module1.fMainForm = New frmMain
-        Module1.fMainForm.Show()
-        Return Module1.fMainForm
-    End Function
-
     <Fact>
     Public Sub FirstRunSavesThePersonAndOpensThePaletteWithIt()
         Ui.Watch(Function(t) DialogResult.OK,

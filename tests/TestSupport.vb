@@ -30,6 +30,12 @@ Friend Module Sandbox
         GetType(Module1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, value)
     End Sub
 
+    ''' <summary>Shows the main form as Module1.Main does; its Load opens the palette.</summary>
+    Public Sub StartProgram()
+        Module1.fMainForm = New frmMain
+        Module1.fMainForm.Show()
+    End Sub
+
     Public Function ReadIni(name As String) As String
         Dim file = Path.Combine(Folder, name)
         Return If(IO.File.Exists(file), IO.File.ReadAllText(file), "")
