@@ -107,6 +107,20 @@ Public Class FillTests
         Assert.Equal({"山田", "taro@example.com"}, Values(b.Document, {"sei", "email"}))
     End Sub
 
+    ''' <summary>The window unloads the pages it leaves, so a page shown again is a new document.</summary>
+    <Theory>
+    <InlineData("form.html")>
+    <InlineData("frames.html")>
+    Public Sub PageShownAgainInTheSameWindowIsFilledAgain(page As String)
+        Dim b = OpenBrowser()
+        StartProgram()
+        b.Navigate(PagePath(page))
+        b.Navigate(PagePath("one.html"))
+        b.Navigate(PagePath(page))
+        Dim form = If(page = "frames.html", b.Document.frames(1), b.Document)
+        Assert.Equal({"山田", "taro@example.com"}, Values(form, {"sei", "email"}))
+    End Sub
+
     <Fact>
     Public Sub FormInAFrameIsFilled()
         Dim b = OpenBrowser()

@@ -136,6 +136,7 @@ Namespace SHDocVw
             End If
 
             mReadyState = tagREADYSTATE.READYSTATE_LOADING
+            If mDoc IsNot Nothing Then mDoc.Unload()
             mDoc = Load(URL)
             mstrURL = URL
             ' Pre-order for NavigateComplete2 (top first), post-order for DocumentComplete (top last).

@@ -153,6 +153,15 @@ Namespace mshtml
         Friend Sub RaiseChanged()
             RaiseEvent Changed()
         End Sub
+
+        ' What IE does to the page a window leaves: its elements and its frames are gone.
+        Friend Sub Unload()
+            For Each f As HTMLDocumentClass In mFrames
+                If f IsNot Nothing Then f.Unload()
+            Next
+            mFrames.Clear()
+            mAll = New DispHTMLElementCollection(New List(Of HTMLElementBase))
+        End Sub
     End Class
 
     ' Result of all, tags(), children and of a namedItem with several matches.
