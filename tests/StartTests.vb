@@ -1,7 +1,7 @@
 Imports melvaTec
 
 ''' <summary>
-''' Start, the version dialog and the palette's button arrays.
+''' Start, the version dialog, the version check and the palette's button arrays.
 ''' </summary>
 Public Class StartTests
     Public Sub New()
@@ -36,5 +36,30 @@ Public Class StartTests
         Assert.Same(palette.cmbUsers, palette.ActiveControl)
         Assert.Equal(5, palette.cmdText.GetIndex(palette._cmdText_5))
         palette.Hide()
+    End Sub
+
+    ''' <summary>The version check at start reads the three parts of the version file; without them, False and zeros.</summary>
+    <Fact>
+    Public Sub VersionFileGivesMajorMinorAndBuild()
+        Dim read = GetType(Module1).GetMethod("mblnGetLatestVersion", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        Dim file = IO.Path.Combine(Sandbox.Folder, "version.xml")
+        IO.File.WriteAllText(file, "<version Major=""2"" Minor=""1"" Build=""7""/>")
+        Dim args As Object() = {file, 0L, 0L, 0L}
+        Assert.True(CBool(read.Invoke(Nothing, args)))
+        Assert.Equal(New Object() {file, 2L, 1L, 7L}, args)
+        IO.File.WriteAllText(file, "<version/>")
+        args = {file, 9L, 9L, 9L}
+        Assert.False(CBool(read.Invoke(Nothing, args)))
+        Assert.Equal(New Object() {file, 0L, 0L, 0L}, args)
+    End Sub
+
+    ''' <summary>A newer version is offered once: it is stored, and compared major first.</summary>
+    <Fact>
+    Public Sub NewerVersionIsOfferedOnce()
+        Assert.True(clsVersion.IsNewThanStoredVersion(2, 1, 7))
+        clsVersion.StoreVersion(2, 1, 7)
+        Assert.False(clsVersion.IsNewThanStoredVersion(2, 1, 7))
+        Assert.False(clsVersion.IsNewThanStoredVersion(2, 0, 9))
+        Assert.True(clsVersion.IsNewThanStoredVersion(3, 0, 0))
     End Sub
 End Class
