@@ -9,15 +9,6 @@ Partial Friend Class frmFloatMain
 	Private Sub frmFloatMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         On Error Resume Next
 
-        'タイトルバーの高さ増分(配置パートで必要だから、先にここで計算)
-        If glngTitleBarHeight <= 0 Then
-            ' Computed once, before placement, because msubShowClipboard adds this twips value to
-            ' the window heights it sets.
-            glngTitleBarHeight = VB6.PixelsToTwipsY(Me.Height) - _
-                    VB6.PixelsToTwipsY(Me.ClientRectangle.Height)
-
-        End If
-
         'フォームの位置 她亜仂埶旊
         Dim fOK As Boolean
 
@@ -124,6 +115,9 @@ Partial Friend Class frmFloatMain
 
         cmdTextPassword.Location = New System.Drawing.Point(lngX1, lngY1 + sngH * 30)
         AddHandler cmdTextPassword.MouseDown, AddressOf cmdTextMouseDown
+        ' The tab control grows so that its first page holds the last row, whatever the rows were
+        ' scaled to.
+        TabControl1.Height = TabControl1.Height + cmdTextPassword.Bottom - TabPage1.Height
 
         ' The second column is anchored at _cmdText_30 and spaced by its height. sngW keeps the
         ' first column's width but is not used below.
@@ -336,13 +330,12 @@ Partial Friend Class frmFloatMain
 
     Private Sub msubShowClipboard()
         On Error Resume Next
+        ' Expanded, the client area ends with the tab control; collapsed, just above it, below the
+        ' combo and Go.
         If mblnShowClipBoard Then
-            ' Heights are in twips. With a 360-twip title bar this gives 10630 expanded and 900
-            ' collapsed.
-            Me.Height = VB6.TwipsToPixelsY(10630 + glngTitleBarHeight - 360)
+            Me.ClientSize = New System.Drawing.Size(Me.ClientSize.Width, TabControl1.Bottom)
         Else
-            'コンボ・ボックスの分だけ増やした50
-            Me.Height = VB6.TwipsToPixelsY(900 + glngTitleBarHeight - 360)
+            Me.ClientSize = New System.Drawing.Size(Me.ClientSize.Width, TabControl1.Top)
         End If
         mnuClipBoard.Checked = mblnShowClipBoard
         TabControl1.Visible = mblnShowClipBoard
@@ -403,6 +396,8 @@ Partial Friend Class frmFloatMain
         Dim str As String = ""
 
         cmd = CType(sender, System.Windows.Forms.Button)
+        ' A click copies as the array buttons do, before the drag starts; no Click follows the drag.
+        cmdTextClick(sender, e)
         str = ToolTip1.GetToolTip(cmd)
         ' Copy and Move are separate flag bits, so adding them is the same as combining them with
         ' Or. The drag carries the full tooltip text.
