@@ -38,6 +38,21 @@ Public Class StartTests
         palette.Hide()
     End Sub
 
+    ''' <summary>Collapsed, the combo and Go show whole; in clipboard view the last row of the scaled palette does.</summary>
+    <Fact>
+    Public Sub PaletteShowsGoCollapsedAndItsLastRowInClipboardView()
+        IO.File.WriteAllText(UserDataIniFileName, "[USER0]" & vbLf & "Visible=True" & vbLf & "Name2=太郎" & vbLf)
+        SaveSetting("melvatec", "data", "V09Message", "True")
+        StartProgram()
+        Dim palette = gfrmFloatMain
+        Assert.True(palette.ClientRectangle.Contains(palette.cmdInput.Bounds))
+        palette.mnuClipBoard.PerformClick()
+        Dim password = palette.cmdTextPassword
+        Assert.True(palette.TabPage1.ClientRectangle.Contains(password.Bounds))
+        Assert.True(palette.ClientRectangle.Contains(palette.RectangleToClient(password.RectangleToScreen(password.ClientRectangle))))
+        palette.Hide()
+    End Sub
+
     ''' <summary>The version check at start reads the three parts of the version file; without them, False and zeros.</summary>
     <Fact>
     Public Sub VersionFileGivesMajorMinorAndBuild()
