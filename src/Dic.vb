@@ -88,7 +88,7 @@ Module Dic
   Public Const PREF_SHIZUOKA_WORDS As String = "静岡県,東海,中部"
   Public Const PREF_NAGANO_WORDS As String = "長野県,甲信越,信越,中部"
   Public Const PREF_AICHI_WORDS As String = "愛知県,東海,中部"
-  Public Const PREF_GIFU_WORDS As String = "岐阜県,関西,中部"
+  Public Const PREF_GIFU_WORDS As String = "岐阜県,東海,中部"
   Public Const PREF_NIIGATA_WORDS As String = "新潟県,甲信越,信越,北陸,中部"
   Public Const PREF_TOYAMA_WORDS As String = "富山県,北陸,中部"
   Public Const PREF_ISHIKAWA_WORDS As String = "石川県,北陸,中部"
@@ -152,8 +152,8 @@ Module Dic
 
     strAry = vstrPref.Split(CType(",", Char))
     strKey = strAry(0)
-    ' Every 都, 府 and 県 in the name is removed, not only a suffix. "京都府" therefore becomes "京".
-    strShortKey = strKey.Replace("都", "").Replace("府", "").Replace("県", "")
+    ' Only a final 都, 府 or 県 is removed, so "京都府" becomes "京都".
+    strShortKey = System.Text.RegularExpressions.Regex.Replace(strKey, "[都府県]$", "")
     ' When nothing was stripped, the list is stored as is so the name does not appear twice.
     If strKey = strShortKey Then
       strDicItem = vstrPref

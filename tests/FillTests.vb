@@ -203,4 +203,13 @@ Public Class FillTests
         Dim names = expected.Select(Function(e) e.Split("="c)(0))
         Assert.Equal(expected, names.Select(Function(n) n & "=" & Value(b.Document, n)))
     End Sub
+
+    ''' <summary>A prefecture radio is found by the short name of the person's prefecture, else by its region.</summary>
+    <Theory>
+    <InlineData("京都府", "prefnames.html", "p=26")>
+    <InlineData("岐阜県", "regions.html", "a=tokai")>
+    Public Sub PrefectureRadioIsCheckedByNameOrRegion(prefecture As String, page As String, expected As String)
+        IO.File.WriteAllText(UserDataIniFileName, IO.File.ReadAllText(UserDataIniFileName).Replace("東京都", prefecture))
+        FieldsAreFilledByTheirLayout(page, expected)
+    End Sub
 End Class
