@@ -2883,7 +2883,7 @@ ERROR_HANDLER:
                         tmpint = hantei(1) - hantei(1) Mod 10
                         Return New Object() {tmpint, 999}
                     Case Else
-                        If (ridx Or 16) <> 0 Then
+                        If (ridx And 16) <> 0 Then
                             '"x～" の後ろは９９９で返す
                             Return New Object() {hantei(1), hantei(1) + 999}
                         Else
