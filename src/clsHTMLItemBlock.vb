@@ -3188,6 +3188,7 @@ ErrDecideNameKana3:
         Dim strBuf As String = ""
         Dim nameCount As Integer
         Dim kanaCount As Integer
+        Dim kanaIdx As Integer
         Dim kanadouji As Boolean
         Dim curColl As New Collection
         Dim j As Integer
@@ -3226,12 +3227,13 @@ ErrDecideNameKana3:
                         End Select
                     ElseIf kanadouji Then
 
-                        nameCount += 1
+                        kanaIdx += 1
 
-                        Select Case nameCount
+                        Select Case kanaIdx
 
                             Case 1, 2
-                                curColl.Add("=" & kanasym & CShort(nameCount))
+                                curColl.Add("=" & kanasym & CShort(kanaIdx))
+                                GoTo ok
                             Case 3, 4
 
                             Case Else

@@ -213,4 +213,20 @@ Public Class FillTests
         IO.File.WriteAllText(UserDataIniFileName, IO.File.ReadAllText(UserDataIniFileName).Replace("東京都", prefecture))
         FieldsAreFilledByTheirLayout(page, expected)
     End Sub
+
+    ''' <summary>Four name boxes in one block take the kana in the two boxes that follow the kana word.</summary>
+    <Theory>
+    <InlineData("フリガナ,<INPUT name=a>,<INPUT name=b>,<INPUT name=c>,<INPUT name=d>", "=NAMEKATAKANA1,=NAMEKATAKANA2,=NAME1,=NAME2")>
+    <InlineData("<INPUT name=a>,<INPUT name=b>,フリガナ,<INPUT name=c>,<INPUT name=d>", "=NAME1,=NAME2,=NAMEKATAKANA1,=NAMEKATAKANA2")>
+    Public Sub FourNameBoxesTakeTheKanaAfterTheKanaWord(tokens As String, expected As String)
+        Dim block As New clsHTMLItemBlock(Nothing)
+        Dim tags As New Collection
+        For Each token In tokens.Split(","c)
+            block.AddToken(token)
+        Next
+        For Each name In {"a", "b", "c", "d"}
+            tags.Add(name)
+        Next
+        Assert.Equal(expected.Split(","c), block.DecideNameKana4(tags, "NAMEKATAKANA").Cast(Of String)())
+    End Sub
 End Class
