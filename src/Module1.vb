@@ -2740,7 +2740,6 @@ ERROR_HANDLER:
         docs(0) = New Object()
         retval = winapi.GetDoc(lpUnknown.ToInt32(), docs, docsize)
 
-        System.Runtime.InteropServices.Marshal.PtrToStructure(lpUnknown, buf1)
         buf1 = System.Runtime.InteropServices.Marshal.GetObjectForIUnknown(lpUnknown)
 
         buf2 = System.Runtime.InteropServices.Marshal.GetObjectForIUnknown(lpUnknown)
