@@ -2734,6 +2734,7 @@ ERROR_HANDLER:
 
         c_guid = New System.Guid("0000011b-0000-0000-C000-000000000046")
         retval = System.Runtime.InteropServices.Marshal.QueryInterface(DopDocumentPtr, c_guid, lpUnknown)
+        System.Runtime.InteropServices.Marshal.Release(DopDocumentPtr)
 
         'ドキュメントを更新する
         winapi.RefreshDoc(doc)
@@ -2747,8 +2748,11 @@ ERROR_HANDLER:
 
         c_guid = New System.Guid("00000100-0000-0000-C000-000000000046")
         retval = System.Runtime.InteropServices.Marshal.QueryInterface(DopDocumentPtr, c_guid, docToPtr)
+        System.Runtime.InteropServices.Marshal.Release(DopDocumentPtr)
+        System.Runtime.InteropServices.Marshal.Release(lpUnknown)
 
         objTemp = System.Runtime.InteropServices.Marshal.GetObjectForIUnknown(docToPtr)
+        System.Runtime.InteropServices.Marshal.Release(docToPtr)
     End Function
 
     Public Interface IMyOleContainer
