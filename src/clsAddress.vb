@@ -695,10 +695,11 @@ Public Class HTMLTable
                 colRawTokens.Remove(mintFirstIndex)
                 ' Remove followed by Add with Before at the same index puts "$CR$" back where the
                 ' removed token was. RawTokens keeps its length, so the FirstIndex and LastIndex
-                ' held by every other table still point at the right tokens.
+                ' held by every other table still point at the right tokens. The last one is added
+                ' after the token before it, because it may be the final token.
                 colRawTokens.Add("$CR$", , mintFirstIndex)
                 colRawTokens.Remove(mintLastIndex)
-                colRawTokens.Add("$CR$", , mintLastIndex)
+                colRawTokens.Add("$CR$", , , mintLastIndex - 1)
                 ' Only TR and TD opening and closing tags between the table tags are replaced;
                 ' text and other tags stay.
                 For intIndex = mintFirstIndex + 1 To mintLastIndex - 1

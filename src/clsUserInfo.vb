@@ -490,7 +490,7 @@ errhandler:
 
     ''' <summary>
     ''' Era-style year number for the era that BirthYearType names. For example, 1990 gives 2, 1980
-    ''' gives 55 and 1920 gives 10. BirthYear must convert with CShort, and for 1989 BirthMonth and
+    ''' gives 55 and 1920 gives 9. BirthYear must convert with CShort, and for 1989 BirthMonth and
     ''' BirthDay must convert too.
     ''' </summary>
     Public ReadOnly Property BirthYearJapan() As Short
@@ -500,7 +500,7 @@ errhandler:
             If y >= 1990 Then
                 BirthYearJapan = y - 1988
             ElseIf y < 1926 Then
-                BirthYearJapan = y - 1910
+                BirthYearJapan = y - 1911
             ElseIf y = 1989 Then
                 If CShort(BirthMonth) = 1 And CShort(BirthDay) <= 7 Then
                     BirthYearJapan = 64
