@@ -1533,7 +1533,7 @@ Done:
                 Text = ReplaceMultiToNull(Text, Dic.MOBILE_OK_WORDS_C)
                 tyoseiteki = InstrMulti(Text, "メールアドレス,メ－ルアドレス,メイルアドレス,ﾒｰﾙｱﾄﾞﾚｽ,ﾒ-ﾙｱﾄﾞﾚｽ,ﾒｲﾙｱﾄﾞﾚｽ,メール,メ－ル,メイル,ﾒｰﾙ,ﾒ-ﾙ,ﾒｲﾙ,メルアド,ﾒﾙｱﾄﾞ,ｍａｉｌ,ＭＡＩＬ,mail,e-mail,email", "勤務", "携帯電話は不可", "携帯電話番号", "配送先", "携帯電話,携帯,けーたい,ケータイ,ｹｰﾀｲ")
                 If InStr(Text, "自宅電話") > 0 Then
-                    If InstrMulti(Text, "または", "又は", "でもOK", "でもよい") > 0 AndAlso InStr(Text, "携帯電話,携帯,けーたい,ケータイ,ｹｰﾀｲ") > 0 Then
+                    If InstrMulti(Text, "または", "又は", "でもOK", "でもよい") > 0 AndAlso InstrMulti(Text, "携帯電話,携帯,けーたい,ケータイ,ｹｰﾀｲ") > 0 Then
                         tyoseiteki = 0
                     End If
                 End If
@@ -1550,6 +1550,12 @@ Done:
                 End If
 
                 If tyoseiteki > 0 Then
+                    '携帯電話合わせかどうか調べる
+                    If InstrMulti(Text, "pc,ｐｃ") > 0 Then
+                        If InstrMulti(Text, "または", "又は") > 0 Then
+                            Return 0
+                        End If
+                    End If
                     Text = Text.Replace("出来", "でき")
                     tyoseiteki = InstrMulti(Text, "不可", "できません", "できない", "遠慮", "だめ", "対応していません", "たいおうしていない", "おりません", "入力しない", "記入しない", _
                                                   "ご利用になれません", "いただけません", "されない", _
@@ -1561,14 +1567,6 @@ Done:
                     End If
 
                 Else
-                    '携帯電話合わせかどうか調べる
-                    If tyoseiteki > 0 Then
-                        If InstrMulti(Text, "pc,ｐｃ") > 0 Then
-                            If InstrMulti(Text, "または", "又は") > 0 Then
-                                Return 0
-                            End If
-                        End If
-                    End If
                     tyoseiteki = InstrMulti(Text, "電話,tel,ｔｅｌ", "暗証番号,パスワード,ﾊﾟｽﾜｰﾄﾞ", "勤務", "magazine id", "magazineid", "プリメール")
                 End If
 
@@ -2038,6 +2036,8 @@ ERROR_HANDLER:
         On Error GoTo ERROR_HANDLER
         txt1 = obj(0).Type
         txt2 = obj(1).Type
+        val1 = obj(0).Value
+        val2 = obj(1).Value
 
         If txt1 <> "hidden" And txt2 <> "hidden" Then
             Exit Function
@@ -2056,8 +2056,8 @@ ERROR_HANDLER:
 
 #Region "Double Tag:隠しタグの1つ目で指定"
     ''' <summary>
-    ''' For a pair of same-named elements where one is hidden, returns the other one. Otherwise
-    ''' returns Nothing.
+    ''' For a pair of same-named elements with the same value where one is hidden, returns the other
+    ''' one. Otherwise returns Nothing.
     ''' </summary>
     Public Function CollectDoubleTag(ByRef obj As Object)
 
