@@ -2741,6 +2741,7 @@ ERROR_HANDLER:
         docs(0) = New Object()
         retval = winapi.GetDoc(lpUnknown.ToInt32(), docs, docsize)
 
+        System.Runtime.InteropServices.Marshal.PtrToStructure(lpUnknown, buf1)
         buf1 = System.Runtime.InteropServices.Marshal.GetObjectForIUnknown(lpUnknown)
 
         buf2 = System.Runtime.InteropServices.Marshal.GetObjectForIUnknown(lpUnknown)
