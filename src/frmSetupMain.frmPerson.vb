@@ -159,17 +159,24 @@ Partial Friend Class frmSetupMain
         Next
     End Sub
     '================================================================================
-    Private Sub WriteData()
+    Private Function WriteData() As Boolean
         '--------------------------------------------------------------------------------
         Dim snPerson As Short
 
-        On Error Resume Next
+        ' A file that cannot be opened for writing, e.g. read-only or locked, is told to the user
+        ' and False is returned, so the caller keeps the dialog open with the edits.
+        On Error GoTo WriteError
+        System.IO.File.OpenWrite(UserDataIniFileName).Close()
 
         For snPerson = 0 To 9
             WriteAPersonData(snPerson)
             WriteAnAddressData(snPerson)
         Next
-    End Sub
+        WriteData = True
+        Exit Function
+WriteError:
+        MsgBox(UserDataIniFileName & " に保存できませんでした。" & vbCr & Err.Description)
+    End Function
     '================================================================================
     Private Sub optIcon_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optIcon.CheckedChanged
         '--------------------------------------------------------------------------------
@@ -276,20 +283,27 @@ Partial Friend Class frmSetupMain
 
 
     '================================================================================
-    Private Sub StoreComments()
+    Private Function StoreComments() As Boolean
         '--------------------------------------------------------------------------------
         Dim strItem As String
         Dim intIndex As Integer, strEntry As String
         strItem = ""
 
         strEntry = SystemIniFileName
+        ' As in WriteData, a file that cannot be written is told to the user and False returned.
+        On Error GoTo WriteError
+        System.IO.File.OpenWrite(strEntry).Close()
         ' Writes exactly 30 keys, CAPTION1 to CAPTION30, in section CLIP, with list index 0 going
         ' to CAPTION1. The list must hold at least 30 items, which RestoreComments provides.
         For intIndex = 1 To 30
             strItem = lstComments.Items.Item(intIndex - 1)
             Module1.WriteProfileStr(strEntry, "CLIP", "CAPTION" & CStr(intIndex), strItem, "")
         Next intIndex
-    End Sub
+        StoreComments = True
+        Exit Function
+WriteError:
+        MsgBox(strEntry & " に保存できませんでした。" & vbCr & Err.Description)
+    End Function
     '================================================================================
     Private Sub RestoreComments()
         '--------------------------------------------------------------------------------

@@ -106,8 +106,9 @@ Partial Friend Class frmSetupMain
 			End If
 		End If
 		
-		' The file is written first, then the toolbar and floating bar reload users from it.
-		Call WriteData()
+		' The file is written first, then the toolbar and floating bar reload users from it. A
+		' failed write has been told to the user and leaves the form open, so the edits stay.
+		If Not WriteData() Then Exit Sub
 		
 		Call fMainForm.UpdateUserData()
 		
@@ -115,7 +116,7 @@ Partial Friend Class frmSetupMain
 			Call frmFloatMain.DefInstance.gsunInitUsers()
 		End If
 		
-		Call StoreComments()
+		If Not StoreComments() Then Exit Sub
 		
 		mblnOk = True
 		Me.DialogResult = System.Windows.Forms.DialogResult.OK

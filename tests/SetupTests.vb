@@ -86,6 +86,24 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub OKWhileTheSettingsFileIsLockedSaysSoAndKeepsTheDialogOpen()
+        IO.File.WriteAllText(UserDataIniFileName, "[USER0]" & vbLf & "Visible=True" & vbLf & "Name1=山田" & vbLf)
+        Dim dlg As New frmSetupMain
+        Ui.Watch(Function(t) DialogResult.OK)
+        dlg.Show()
+        FillPerson(dlg, "佐藤", "花子", "大阪府")
+        Using IO.File.Open(UserDataIniFileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
+            dlg.cmdOK.PerformClick()
+            Ui.Pump()
+        End Using
+        Ui.StopWatching()
+        Assert.Equal({UserDataIniFileName & " に保存できませんでした。"}, Ui.Seen.Select(Function(t) t.Split(CChar(vbCr))(0)))
+        Assert.True(dlg.Visible)
+        Assert.DoesNotContain("佐藤", Sandbox.ReadIni("userdata.ini"))
+        dlg.Hide()
+    End Sub
+
+    <Fact>
     Public Sub NoVisibleUserAtStartAsksToRegister()
         IO.File.WriteAllText(UserDataIniFileName, "[USER0]" & vbLf & "Name1=山田" & vbLf)
         Ui.Watch(Function(t) DialogResult.OK,
