@@ -366,7 +366,7 @@ Friend Class IButton
 
         Dim offsetx As Short
         Dim offsety As Short
-        ' The pushed state shifts the picture and caption by one unit right and down so the
+        ' The pushed state shifts the picture and caption by one pixel right and down so the
         ' content appears pressed in.
         Select Case m_BorderType
             Case 0
@@ -390,27 +390,27 @@ Friend Class IButton
             Case 0
                 ' Only X and Y are applied, so the zero width and height are ignored and the
                 ' picture keeps its designer size.
-                imgPicture.SetBounds(VB6.TwipsToPixelsX(4 + offsetx), VB6.TwipsToPixelsY(3 + offsety), 0, 0, System.Windows.Forms.BoundsSpecified.X Or System.Windows.Forms.BoundsSpecified.Y)
+                imgPicture.SetBounds(4 + offsetx, 3 + offsety, 0, 0, System.Windows.Forms.BoundsSpecified.X Or System.Windows.Forms.BoundsSpecified.Y)
                 lblCaption.TextAlign = System.Drawing.ContentAlignment.TopLeft
                 ' The caption starts after the 16-wide picture plus a gap of 10, is centred
                 ' vertically on the control's height, and fills the remaining width.
-                lblCaption.SetBounds(VB6.TwipsToPixelsX(16 + 10 + offsetx), VB6.TwipsToPixelsY(h \ 2 - VB6.PixelsToTwipsY(lblCaption.Height) \ 2 + offsety), VB6.TwipsToPixelsX(w - (16 + 10) - offsetx - 4), 0, System.Windows.Forms.BoundsSpecified.X Or System.Windows.Forms.BoundsSpecified.Y Or System.Windows.Forms.BoundsSpecified.Width)
+                lblCaption.SetBounds(16 + 10 + offsetx, h \ 2 - lblCaption.Height \ 2 + offsety, w - (16 + 10) - offsetx - 4, 0, System.Windows.Forms.BoundsSpecified.X Or System.Windows.Forms.BoundsSpecified.Y Or System.Windows.Forms.BoundsSpecified.Width)
             Case 1
                 ' The picture is centred horizontally, and the caption goes below it at 3 + 16 +
                 ' 2.
-                imgPicture.SetBounds(VB6.TwipsToPixelsX(w \ 2 - 16 \ 2 + offsetx), VB6.TwipsToPixelsY(3 + offsety), 0, 0, System.Windows.Forms.BoundsSpecified.X Or System.Windows.Forms.BoundsSpecified.Y)
+                imgPicture.SetBounds(w \ 2 - 16 \ 2 + offsetx, 3 + offsety, 0, 0, System.Windows.Forms.BoundsSpecified.X Or System.Windows.Forms.BoundsSpecified.Y)
                 ' A caption wider than the control minus 7 is left-aligned so its start stays
                 ' visible. Otherwise it is centred under the picture.
-                If VB6.PixelsToTwipsX(lblCaptionA.Width) > w - 7 Then
+                If lblCaptionA.Width > w - 7 Then
                     lblCaption.TextAlign = System.Drawing.ContentAlignment.TopLeft
                 Else
                     lblCaption.TextAlign = System.Drawing.ContentAlignment.TopCenter
                 End If
-                lblCaption.SetBounds(VB6.TwipsToPixelsX(3 + offsetx), VB6.TwipsToPixelsY(3 + offsety + 16 + 2), VB6.TwipsToPixelsX(w - 6), 0, System.Windows.Forms.BoundsSpecified.X Or System.Windows.Forms.BoundsSpecified.Y Or System.Windows.Forms.BoundsSpecified.Width)
+                lblCaption.SetBounds(3 + offsetx, 3 + offsety + 16 + 2, w - 6, 0, System.Windows.Forms.BoundsSpecified.X Or System.Windows.Forms.BoundsSpecified.Y Or System.Windows.Forms.BoundsSpecified.Width)
             ' This is a text-only layout. The picture box is not moved.
             Case 2
                 lblCaption.TextAlign = System.Drawing.ContentAlignment.TopLeft
-                lblCaption.SetBounds(VB6.TwipsToPixelsX(4 + offsetx), VB6.TwipsToPixelsY(h \ 2 - VB6.PixelsToTwipsY(lblCaption.Height) \ 2 + offsety), VB6.TwipsToPixelsX(w - offsetx - 6), 0, System.Windows.Forms.BoundsSpecified.X Or System.Windows.Forms.BoundsSpecified.Y Or System.Windows.Forms.BoundsSpecified.Width)
+                lblCaption.SetBounds(4 + offsetx, h \ 2 - lblCaption.Height \ 2 + offsety, w - offsetx - 6, 0, System.Windows.Forms.BoundsSpecified.X Or System.Windows.Forms.BoundsSpecified.Y Or System.Windows.Forms.BoundsSpecified.Width)
             ' Values 3 and 4, like any other value, leave the current layout unchanged.
             Case 3
             Case 4
@@ -460,12 +460,12 @@ Friend Class IButton
         ToolTip1.SetToolTip(imgPicture, Text)
     End Sub
     ''' <summary>
-    ''' The bounds are inclusive. A point exactly at w * tppx still counts as inside, and negative
-    ''' coordinates from a release left of or above the part fail. The Single coordinates are
-    ''' rounded to Integer on the call.
+    ''' The bounds and the point are all in twips, and the bounds are inclusive. A point exactly at
+    ''' w still counts as inside, and negative coordinates from a release left of or above the part
+    ''' fail. The Single coordinates are rounded to Integer on the call.
     ''' </summary>
     Private Function InRect(ByVal w As Integer, ByVal h As Integer, ByVal x As Integer, ByVal y As Integer) As Boolean
-        If x >= 0 And y >= 0 And x <= w * tppx And y <= h * tppy Then InRect = True
+        If x >= 0 And y >= 0 And x <= w And y <= h Then InRect = True
 
     End Function
 #End Region

@@ -38,6 +38,26 @@ Public Class StartTests
         palette.Hide()
     End Sub
 
+    ''' <summary>The main bar's IButton places picture and caption in pixels, pressed one pixel in; a release far off is no click.</summary>
+    <Fact>
+    Public Sub IButtonPlacesItsPartsInPixelsAndClicksOnlyOverThem()
+        Dim ib As New IButton With {.Size = New Drawing.Size(80, 28), .Caption = "太郎"}
+        Dim h = ib.lblCaption.Height
+        Assert.Equal(New Drawing.Rectangle(26, 14 - h \ 2, 50, h), ib.lblCaption.Bounds)
+        Dim mouse = Sub(name As String, x As Integer, y As Integer) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ib.imgPicture, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+        Dim clicks = 0
+        AddHandler ib.Click, Sub(s, e) clicks += 1
+        mouse("OnMouseDown", 8, 8)
+        Assert.Equal(New Drawing.Point(5, 4), ib.imgPicture.Location)
+        mouse("OnMouseUp", 200, 200)
+        Assert.Equal(0, clicks)
+        ib.TextAlign = 1
+        Assert.Equal(New Drawing.Rectangle(3, 21, 74, h), ib.lblCaption.Bounds)
+        Assert.Equal(Drawing.ContentAlignment.TopCenter, ib.lblCaption.TextAlign)
+        ib.TextAlign = 2
+        Assert.Equal(New Drawing.Rectangle(4, 14 - h \ 2, 74, h), ib.lblCaption.Bounds)
+    End Sub
+
     ''' <summary>Collapsed, the combo and Go show whole; in clipboard view the last row of the scaled palette does.</summary>
     <Fact>
     Public Sub PaletteShowsGoCollapsedAndItsLastRowInClipboardView()
