@@ -365,6 +365,7 @@ Partial Friend Class frmFloatMain
 
     Private Sub lblAuto_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblAuto.Click
         gblnAuto = Not gblnAuto
+        mnuAutoInputMode.Checked = gblnAuto
     End Sub
 
     Private Sub mnuClipBoard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuClipBoard.Click

@@ -196,8 +196,11 @@ WriteError:
                 ' Cleared first, so a failed file load leaves no stale icon on screen.
                 imgIcon.Image = Nothing
                 If txtIconFileName.Text = "" Then Exit Sub
-                ' Image.FromFile keeps the file locked until the image is disposed.
-                imgIcon.Image = Image.FromFile(GetFullPath(txtIconFileName.Text))
+                ' Image.FromFile keeps the file locked until the image is disposed, so a copy is
+                ' shown and the file's image disposed at once.
+                Dim imgFile As Image = Image.FromFile(GetFullPath(txtIconFileName.Text))
+                imgIcon.Image = New Bitmap(imgFile)
+                imgFile.Dispose()
             Case Else
 
         End Select
