@@ -211,8 +211,8 @@ NextFields:
             Next i
         End If
         If Not obj.tagName = "SELECT" Then Exit Sub
-        For j = 1 To UBound(vstrRHS)
-            fDone = SelectOption(objElmt, vstrRHS(j), True)
+        For j = 0 To UBound(vstrRHS)
+            fDone = SelectOption(obj, vstrRHS(j), True)
             If fDone = True Then Exit Sub
         Next j
     End Sub
@@ -228,6 +228,7 @@ NextFields:
         Dim strRhs As String
         On Error Resume Next
         If IsNothing(obj) Then Exit Sub
+        strTmp = vstrRHS(0)
         If InStr(TypeName(obj), "HTMLElementCollection") > 0 Then
             For i = 0 To obj.length - 1
                 objElmt = obj(i)
@@ -257,17 +258,17 @@ NextFields:
         Dim i As Integer
         On Error Resume Next
         obj = GetDocItem(doc, CStr(lhs))
-        ' A single element gets the value directly. For a collection, every element except hidden
-        ' ones is written.
+        ' A single radio is checked when its value is rhs. For a collection, the element whose value
+        ' is rhs is checked; hidden ones are skipped. No value is written.
         If Not InStr(TypeName(obj), "HTMLElementCollection") > 0 Then
             If Not obj Is Nothing Then
-                obj.Value = rhs
+                If obj.Value = rhs Then obj.checked = True
             End If
             Exit Sub
         End If
         For i = 0 To obj.length - 1
             objElmt = obj(i)
-            If objElmt.Type <> "hidden" Then objElmt.Value = rhs
+            If objElmt.Type <> "hidden" And objElmt.Value = rhs Then objElmt.checked = True
         Next i
     End Sub
 
@@ -277,13 +278,13 @@ NextFields:
         On Error Resume Next
         If Not InStr(TypeName(obj), "HTMLElementCollection") > 0 Then
             If Not obj Is Nothing Then
-                obj.Value = rhs
+                If obj.Value = rhs Then obj.checked = True
             End If
             Exit Sub
         End If
         For i = 0 To obj.length - 1
             objElmt = obj(i)
-            If objElmt.Type <> "hidden" Then objElmt.Value = rhs
+            If objElmt.Type <> "hidden" And objElmt.Value = rhs Then objElmt.checked = True
         Next i
     End Sub
 

@@ -361,7 +361,7 @@ Partial Friend Class clsHTMLItems
 			
 			Select Case strType
 				Case "radio"
-					Call FillRadioObj(objTarget, UserInfo.GetUserInfo("BIRTHYEAR"))
+					Call FillRadioObj(objTarget, "西暦")
 				Case "checkbox"
 				Case Else
 					Call FillText(doc, lhs, "西暦")

@@ -267,7 +267,8 @@ ErrorProc:
         On Error GoTo ErrorProc
 
         ' This replaces the GoTo handler. A failing statement is skipped and the loop goes on with
-        ' the next option.
+        ' the next option. Each option starts with no text and no range, so an option whose label
+        ' or range fails is not judged by the previous one's.
         On Error Resume Next
 		
 		If InStr(TypeName(obj), "ElementCollection") > 0 Then
@@ -280,6 +281,8 @@ ErrorProc:
 			
 			For j = 0 To s0 - 1
                 op = obj.Item(j)
+                strOption = ""
+                r = DBNull.Value
 
                 If optionObjColl Is Nothing Then
                     strOption = CStr(op.Value)
@@ -310,6 +313,7 @@ ErrorProc:
             s0 = CInt(obj.Count)
             For s1 = 1 To s0
                 op = obj.Item(s1)
+                r = DBNull.Value
                 r = InterpretRange(CStr(op.Value))
                 If Not IsDBNull(r) Then
                     minAge = CInt(r(LBound(r)))
@@ -331,6 +335,7 @@ ErrorProc:
                     System.Threading.Thread.Sleep(1)
                     optstr = CStr(op.text)
                 End If
+                r = DBNull.Value
                 r = InterpretRange(optstr)
                 If Not IsDBNull(r) Then
                     minAge = CInt(r(LBound(r)))

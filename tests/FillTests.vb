@@ -203,4 +203,37 @@ Public Class FillTests
         Dim names = expected.Select(Function(e) e.Split("="c)(0))
         Assert.Equal(expected, names.Select(Function(n) n & "=" & Value(b.Document, n)))
     End Sub
+
+    ''' <summary>
+    ''' The fillers below the rules select the wanted option, its first candidate included, in one
+    ''' select or in each of a pair, check the radio of the wanted value (西暦 for an era type) and
+    ''' leave the values alone, and judge each age choice by its own label.
+    ''' </summary>
+    <Theory>
+    <InlineData("FillSelectMulti", "s", "2", "s=2")>
+    <InlineData("FillSelectObj", "ss", "2", "ss1=2", "ss2=2")>
+    <InlineData("FillRadio", "r", "b", "r=b")>
+    <InlineData("FillRadioObj", "r", "b", "r=b")>
+    <InlineData("FillBirthYearType", "era", "BIRTHYEARTYPE", "era=西暦")>
+    <InlineData("FillAgeObj", "age", "30", "age=1")>
+    Public Sub FillersCheckOrSelectTheWantedChoice(filler As String, field As String, wanted As String, ParamArray expected As String())
+        Dim b = OpenBrowser(PagePath("b_choice_fillers.html"))
+        StartProgram()
+        Dim items As New clsHTMLItems With {.UserInfo = gobjCurrentUserInfo}
+        Dim fill = GetType(clsHTMLItems).GetMethod(filler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        fill.Invoke(items, fill.GetParameters().Select(Function(p) As Object
+                                                           Select Case p.Name
+                                                               Case "doc" : Return b.Document
+                                                               Case "lhs" : Return field
+                                                               Case "obj" : Return b.Document.all.namedItem(field)
+                                                               Case Else : Return If(p.ParameterType.IsArray, CObj({wanted}), wanted)
+                                                           End Select
+                                                       End Function).ToArray())
+        Dim shown = Function(n As String) As String
+                        Dim item As Object = b.Document.all.namedItem(n)
+                        If TypeName(item) = "HTMLInputElementClass" AndAlso Not item.checked Then Return n & "="
+                        Return n & "=" & Value(b.Document, n)
+                    End Function
+        Assert.Equal(expected, expected.Select(Function(e) shown(e.Split("="c)(0))))
+    End Sub
 End Class
