@@ -133,8 +133,9 @@ Partial Friend Class clsHTMLItems
 		strTarg = lhs
 		objTarget = GetDocItem(doc, strTarg)
 		
-		' vblnJapan chooses the value, but the Select branch below is chosen by boolYearJapan.
-		If vblnJapan Then
+		' The era year is taken when vblnJapan is set or an era type was chosen before, as the Select
+		' branch below is chosen by boolYearJapan.
+		If vblnJapan Or boolYearJapan Then
 			strVal = CStr(UserInfo.BirthYearJapan)
 		Else
 			strVal = UserInfo.GetUserInfo(rhs)
@@ -298,12 +299,12 @@ Partial Friend Class clsHTMLItems
 		ElseIf strTagName = "SELECT" And boolYearJapan Then
 			
 			' 生年月日セレクトの場合
-			If rhs = "BIRTHYEAR" Then
+			If rhs = "BIRTHYEARCNT" Then
 				Count111 = 1
-			ElseIf Len(rhs) = Len("BIRTHYEAR") + 2 Then 
-				' The era branch reads the same two digits, but after the nine-character BIRTHYEAR
-				' prefix, so BIRTHYEAR21 gives 2 and 1.
-				Count111 = CInt(Mid(rhs, Len("BIRTHYEAR") + 1, 1))
+			ElseIf Len(rhs) = Len("BIRTHYEARCNT") + 2 Then 
+				' The era branch reads the same two digits after the BIRTHYEARCNT prefix, so
+				' BIRTHYEARCNT21 gives 2 and 1.
+				Count111 = CInt(Mid(rhs, Len("BIRTHYEARCNT") + 1, 1))
 				Count112 = CInt(Right(rhs, 1))
 			End If
 			
