@@ -190,13 +190,16 @@ Public Class FillTests
     ''' <summary>
     ''' Name and kana in one field or two, zip and phone whole or in parts, e-mail whole or split
     ''' at @, birthday selects with units and padded values, sex radios labelled by LABEL, a
-    ''' prefecture select keyed by name, and an age select of single ages below a range.
+    ''' prefecture select keyed by name, an age select of single ages below a range, and after an
+    ''' era select the era year in one select or split in two.
     ''' </summary>
     <Theory>
     <InlineData("one.html", "name=山田　太郎", "kana=やまだ　たろう", "zip=100-0001", "tel=03-1234-5678", "mail=taro@example.com")>
     <InlineData("parts.html", "n1=山田", "n2=太郎", "k1=ヤマダ", "k2=タロウ", "z1=100", "z2=0001", "t1=03", "t2=1234", "t3=5678", "m1=taro", "m2=example.com")>
     <InlineData("choices.html", "y=1980", "m=07", "d=15", "s=m", "p=東京都")>
     <InlineData("singleages.html", "a=20")>
+    <InlineData("b_era_year_select.html", "g=昭和", "y=55")>
+    <InlineData("b_era_year_split.html", "g=昭和", "y1=5", "y2=5", "m=7", "d=15")>
     Public Sub FieldsAreFilledByTheirLayout(page As String, ParamArray expected As String())
         Dim b = OpenBrowser(PagePath(page))
         StartProgram()
@@ -228,5 +231,38 @@ Public Class FillTests
             tags.Add(name)
         Next
         Assert.Equal(expected.Split(","c), block.DecideNameKana4(tags, "NAMEKATAKANA").Cast(Of String)())
+    End Sub
+
+    ''' <summary>
+    ''' The fillers below the rules select the wanted option, its first candidate included, in one
+    ''' select or in each of a pair, check the radio of the wanted value (西暦 for an era type) and
+    ''' leave the values alone, and judge each age choice by its own label.
+    ''' </summary>
+    <Theory>
+    <InlineData("FillSelectMulti", "s", "2", "s=2")>
+    <InlineData("FillSelectObj", "ss", "2", "ss1=2", "ss2=2")>
+    <InlineData("FillRadio", "r", "b", "r=b")>
+    <InlineData("FillRadioObj", "r", "b", "r=b")>
+    <InlineData("FillBirthYearType", "era", "BIRTHYEARTYPE", "era=西暦")>
+    <InlineData("FillAgeObj", "age", "30", "age=1")>
+    Public Sub FillersCheckOrSelectTheWantedChoice(filler As String, field As String, wanted As String, ParamArray expected As String())
+        Dim b = OpenBrowser(PagePath("b_choice_fillers.html"))
+        StartProgram()
+        Dim items As New clsHTMLItems With {.UserInfo = gobjCurrentUserInfo}
+        Dim fill = GetType(clsHTMLItems).GetMethod(filler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        fill.Invoke(items, fill.GetParameters().Select(Function(p) As Object
+                                                           Select Case p.Name
+                                                               Case "doc" : Return b.Document
+                                                               Case "lhs" : Return field
+                                                               Case "obj" : Return b.Document.all.namedItem(field)
+                                                               Case Else : Return If(p.ParameterType.IsArray, CObj({wanted}), wanted)
+                                                           End Select
+                                                       End Function).ToArray())
+        Dim shown = Function(n As String) As String
+                        Dim item As Object = b.Document.all.namedItem(n)
+                        If TypeName(item) = "HTMLInputElementClass" AndAlso Not item.checked Then Return n & "="
+                        Return n & "=" & Value(b.Document, n)
+                    End Function
+        Assert.Equal(expected, expected.Select(Function(e) shown(e.Split("="c)(0))))
     End Sub
 End Class
