@@ -24,7 +24,7 @@ Friend Class clsFrameInfo
 	
 	Public ReadOnly Property UserInfo() As clsUserInfo
 		Get
-			UserInfo = gobjCurrentUserInfo
+			UserInfo = ParentManager.UserInfo
 		End Get
 	End Property
 	

@@ -72,7 +72,12 @@ NextFrameLoop:
 
     Public ReadOnly Property UserInfo() As clsUserInfo
         Get
-            UserInfo = gobjCurrentUserInfo
+            ' The user passed to Fill, while that fill runs; otherwise the current user.
+            If prvUserInfo Is Nothing Then
+                UserInfo = gobjCurrentUserInfo
+            Else
+                UserInfo = prvUserInfo
+            End If
         End Get
     End Property
 	'Framesに@をつけておくと、VBではデフォルトプロパティになります。
@@ -154,6 +159,7 @@ NextFrameLoop:
         End If
 
         Fill = FillResult
+        prvUserInfo = Nothing
     End Function
 
     ''' <summary>

@@ -91,6 +91,9 @@ Public Class FillTests
         Assert.Equal(Taro, Values(b.Document, FormFields))
         gfrmFloatMain.cmbUsers.SelectedIndex = 1
         Assert.Equal(Hanako, Values(b.Document, FormFields))
+        ' A fill for the first person fills with that person, though the combo shows another.
+        Module1.fMainForm.subUsersClick(0)
+        Assert.Equal(Taro, Values(b.Document, FormFields))
     End Sub
 
     <Theory>
