@@ -131,8 +131,10 @@ Friend Class clsInputForm
 					CObj(Browser).Visible = True
 				Else
 					' The loop exits only when setting Visible leaves Err.Number at 0. Otherwise
-					' the object is dropped and a new one is fetched with GetObject.
+					' the object is dropped and a new one is fetched with GetObject. Err is
+					' cleared before each try.
 					Do
+						Err.Clear()
 						CObj(Browser).Visible = True
 						If Err.Number = 0 Then Exit Do
 						Browser = Nothing
@@ -547,6 +549,7 @@ ErrorHandler:
             Else
                 ' Same reacquire loop as the URL setter.
                 Do
+                    Err.Clear()
                     CObj(Browser).Visible = True
                     If Err.Number = 0 Then Exit Do
                     Browser = Nothing
