@@ -13,7 +13,7 @@ Friend Class clsFrameInfo
 	
 	Public Action As String = "" 'フォームのアクション
 
-    Private mHTMLItemsCollection As Collection
+    Private mHTMLItemsCollection As New Collection
     Private mDocument As Object
 	
 	Private mstrParentName As String = "" '登録時の親ウインドウ名。

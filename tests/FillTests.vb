@@ -157,6 +157,17 @@ Public Class FillTests
         Assert.EndsWith("|%20TEL%2003-1234-5678", url)
     End Sub
 
+    ''' <summary>In manual mode with auto input off, a frame that was never scanned fills nothing.</summary>
+    <Fact>
+    Public Sub FrameNeverScannedFillsNothingInManualMode()
+        Dim b = OpenBrowser(PagePath("form.html"))
+        gblnAuto = False
+        Dim frame As New clsFrameInfo With {.InputMode = clsLink.InputModes.manualinput, .ParentManager = New clsFrameManager}
+        frame.document = b.Document
+        Assert.False(frame.Fill())
+        Assert.Equal("", Value(b.Document, "sei"))
+    End Sub
+
     <Fact>
     Public Sub StatusLineFollowsTheAutoInputMode()
         Dim b = OpenBrowser()
