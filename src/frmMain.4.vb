@@ -66,6 +66,7 @@ Partial Friend Class frmMain
 	End Sub
 	
 	Private Sub cmdTestFill_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdTestFill.Click
+		If curForm Is Nothing Then Exit Sub
 		curForm.Fill(Nothing)
 	End Sub
 	
@@ -77,6 +78,7 @@ Partial Friend Class frmMain
 	Private Sub cmdTestOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdTestOpen.Click
 		lblTimer.Text = "True"
 		
+		If curForm Is Nothing Then Exit Sub
 		curForm.URL() = cmbTestURL.Text
 	End Sub
 	
@@ -517,6 +519,7 @@ ErrorHandler:
 
         'UPGRADE_WARNING: オブジェクト curForm.Browser.Document の既定プロパティを解決できませんでした。'ms-help://MS.VSCC.v90/DFCT/redirect.htm?keyword="6BA9B8D2"' をクリックしてください。
         'UPGRADE_WARNING: オブジェクト objHTMLDocument をオブジェクト winapi.RefreshDoc(curForm.Browser.Document) に設定します。'ms-help://MS.VSCC.v90/DFCT/redirect.htm?keyword="6BA9B8D2"' をクリックしてください。
+        If curForm Is Nothing Then Exit Sub
         objHTMLDocument = winapi.RefreshDoc(curForm.Browser.Document)
 
     End Sub
@@ -621,6 +624,7 @@ ErrorHandler:
         Call mnuNextUser_Click(eventSender, eventArgs)
     End Sub
     Public Sub mnuNextUser_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles mnuNextUser.Click
+        If curForm Is Nothing Then Exit Sub
         curForm.FillNextUser()
     End Sub
     'UPGRADE_NOTE: Name は Name_Renamed にアップグレードされました。 '

@@ -179,10 +179,11 @@ Public Class FillTests
     End Sub
 
     <Fact>
-    Public Sub GoWithoutABrowserDoesNothing()
+    Public Sub GoOrNextUserWithoutABrowserDoesNothing()
         StartProgram()
         Ui.Watch(Function(t) DialogResult.OK)
         gfrmFloatMain.cmdInput.PerformClick()
+        Module1.fMainForm.mnuNextUser_Click(Nothing, EventArgs.Empty)
         Ui.Pump()
         Ui.StopWatching()
         Assert.Empty(Ui.Seen)
