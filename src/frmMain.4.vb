@@ -140,9 +140,8 @@ Partial Friend Class frmMain
 		On Error Resume Next
 		
 		Dim CPamode As Integer
-		CPamode = 0
-        ' CPamode is fixed at 0, so the menu always starts unchecked. The registry value is read
-        ' only when the menu item is toggled.
+		CPamode = CInt(GetRegData("ControlPanelMode", "0"))
+        ' The menu starts checked when the stored mode is not 0, as mnuControlPanel_Click leaves it.
         mnuControlPanel.Checked = (CPamode <> 0)
         Call SetFormFont(Me)
 		
