@@ -245,12 +245,12 @@ L0:
             End If
         End If
 
-' Reloading restarts here after the setup dialog. Users and Forms are rebuilt on every pass, so
-' all tracked forms are dropped.
+' Reloading restarts here after the setup dialog. Users are rebuilt on every pass; Forms is made
+' only once, so the tracked forms are kept when the user data is updated.
 NEXT_USER:
 
         Users = New Collection
-        Forms = New Collection
+        If Forms Is Nothing Then Forms = New Collection
 
         Dim u As clsUserInfo
         ' Profiles are read from the slots USER0 to USER9, so at most ten users are loaded.
