@@ -374,7 +374,7 @@ NEXT_USER:
     End Sub
 
     ''' <summary>
-    ''' Only the first form in collection order that has a browser gets the text. Loop errors are
+    ''' Only the form with the given key gets the text, if it has a browser. Loop errors are
     ''' ignored.
     ''' </summary>
     Public Sub SetBrowserStatusBar(ByRef key As String, ByRef txt As String)
@@ -383,7 +383,7 @@ NEXT_USER:
         Dim i As Integer
         For i = 1 To Forms.Count()
             If Forms.Item(i) Is Nothing = False Then
-                If Forms.Item(i).Browser Is Nothing = False Then
+                If Forms.Item(i).key = key And Forms.Item(i).Browser Is Nothing = False Then
                     Forms.Item(i).Browser.StatusText = txt
                     Exit For
                 End If
