@@ -205,7 +205,7 @@ NextFormTag:
 		Dim result As Boolean
 		' Only manual mode rescans. Autoinput relies on the scan done when the document was set.
 		If InputMode = clsLink.InputModes.manualinput Then
-			result = InterpretHTML
+			InterpretHTML()
 		End If
 		
         For Each HTMLItems In mHTMLItemsCollection
@@ -234,7 +234,7 @@ NextFormTag:
 		Dim HTMLItems As clsHTMLItems
 		Dim result As Boolean
 		If (InputMode = clsLink.InputModes.manualinput) Or (InputMode = clsLink.InputModes.autoinput) Then
-			result = InterpretHTML
+			InterpretHTML()
 		End If
 		
 		If mHTMLItemsCollection Is Nothing = False Then
