@@ -160,9 +160,8 @@ Friend Class clsInputForm
 			mstrURL = Browser.Document.URL
 			If mstrURL = "" Then
 				If CObj(Browser).ReadyState >= SHDocVw.tagREADYSTATE.READYSTATE_INTERACTIVE Then
-					' This assignment goes through the URL setter, which navigates the browser to
-					' LocationURL. The property still returns "".
-					URL = Browser.LocationURL
+					' The browser's LocationURL is returned instead.
+					mstrURL = Browser.LocationURL
 				End If
 			End If
 		End Get
