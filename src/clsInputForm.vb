@@ -236,7 +236,7 @@ Friend Class clsInputForm
 				Navigate(Link.FrameURL, Flags, , URL)
 				Exit Sub
 			End If
-		ElseIf ((TargetFrameName = "" Or TargetFrameName = "new" Or TargetFrameName = "_brank" Or TargetFrameName = "sub") And pDisp Is Browser0 And mLink.InputMode = clsLink.InputModes.autoinput) AndAlso Not CompareURL(URL, Link.FrameURL) Then
+		ElseIf ((TargetFrameName = "" Or TargetFrameName = "new" Or TargetFrameName = "_blank" Or TargetFrameName = "sub") And pDisp Is Browser0 And mLink.InputMode = clsLink.InputModes.autoinput) AndAlso Not CompareURL(URL, Link.FrameURL) Then
 			If Link.NoHeaderFlag Or gblnNoHeader Then
 			Else
 				boolFirstNavigate = True
