@@ -743,13 +743,15 @@ errHandler:
         On Error Resume Next
         If Link.NoHeaderFlag Or gblnNoHeader Then
             CurrentName = Browser.LocationName
-            ' When the page has no title, the name is taken from the window caption. The text
-            ' before "- Microsoft Internet" is kept.
+            ' When the page has no title, the name is taken from the window caption, which ends
+            ' at the first null character. The text before "- Microsoft Internet" is kept.
             If CurrentName = Browser.LocationURL Then
                 CurrentName = ""
                 notused = New String(Chr(0), 1024)
                 HWnd = Browser0.HWND
                 r = GetWindowText(HWnd, notused, Len(notused))
+                r = InStr(notused, Chr(0))
+                If r > 0 Then notused = Left(notused, r - 1)
                 r = InStr(notused, "- Microsoft Internet")
                 If r > 0 Then
                     notused = Left(notused, r - 1)
