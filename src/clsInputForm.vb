@@ -483,9 +483,11 @@ ErrorHandler:
 			lngRet = SendMessage(Browser0.HWND, 7, 0, 0)
 			For i = 1 To Len(vstrText)
 				strChar = Mid(vstrText, i, 1)
-				' Each character is sent as its Asc code in one WM_CHAR message.
+				' Each character is sent as its Asc code in WM_CHAR messages; a double-byte code
+				' goes as its lead byte, then its trail byte.
 				lngCharCode = Asc(strChar)
-				lngRet = SendMessage(Browser0.HWND, WM_CHAR, lngCharCode, 0)
+				If lngCharCode > 255 Then lngRet = SendMessage(Browser0.HWND, WM_CHAR, lngCharCode \ 256, 0)
+				lngRet = SendMessage(Browser0.HWND, WM_CHAR, lngCharCode And 255, 0)
 			Next
 		Catch ex As Exception
 		End Try
