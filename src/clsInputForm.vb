@@ -608,11 +608,11 @@ ErrorHandler:
         End If
         newstring = ""
         newstring = "Present"
-        ' Lowercases the whole link, including the address and any existing subject or body text.
-        ' This lowercased value is also what errHandler returns, for example when Users.Count is 0
-        ' and Mod divides by zero.
-        org = StrConv(org, vbLowerCase)
+        ' Subject and body are looked for in a lowercased copy; the link itself keeps its case.
+        ' errHandler returns the link as it came, for example when Users.Count is 0 and Mod
+        ' divides by zero.
         retstr = org
+        org = StrConv(org, vbLowerCase)
         If InStr(org, "?subject") > 0 Then
             subjectflag = True
             If InStr(org, "&body") > 0 Then
@@ -633,7 +633,7 @@ ErrorHandler:
         ElseIf subjectflag And bodyflag Then
             retstr = retstr & "%20:" & Users.Item(idx + 1).GetMailInfo
         ElseIf (Not (subjectflag) And bodyflag) Then
-            retstr = Replace(retstr, "?body=", "?subject=" & newstring & "&body=")
+            retstr = Replace(retstr, "?body=", "?subject=" & newstring & "&body=", , , CompareMethod.Text)
             retstr = retstr & "%20:" & Users.Item(idx + 1).GetMailInfo
         Else
             ModifyMailto = vbNullString
@@ -644,7 +644,7 @@ ErrorHandler:
         ModifyMailto = retstr
         Exit Function
 errHandler:
-        ModifyMailto = org
+        ModifyMailto = retstr
     End Function
 
     Private Function mobjSearchDoc(ByVal doc As Object, ByVal URL As String, ByVal cntfraorg As Integer) As Object
