@@ -623,11 +623,11 @@ ErrorHandler:
         End If
         Dim idx As Short
         idx = c Mod Users.Count
-        ' "mailto:a@b" becomes "mailto:a@b?subject=Present&body=" followed by the mail info. When
-        ' a subject exists, a body is appended. When a body exists, "%20:" and the info are
-        ' appended to the end of the string.
+        ' "mailto:a@b" becomes "mailto:a@b?subject=Present&body=" followed by the mail info, with
+        ' "&" for "?" when the link has other parameters. When a subject exists, a body is
+        ' appended. When a body exists, "%20:" and the info are appended to the end of the string.
         If (Not (subjectflag) And (Not (bodyflag))) Then
-            retstr = retstr & "?subject=" & newstring & "&body=" & Users.Item(idx + 1).GetMailInfo
+            retstr = retstr & IIf(InStr(org, "?") > 0, "&", "?") & "subject=" & newstring & "&body=" & Users.Item(idx + 1).GetMailInfo
         ElseIf subjectflag And (Not (bodyflag)) Then
             retstr = retstr & "&body=" & Users.Item(idx + 1).GetMailInfo
         ElseIf subjectflag And bodyflag Then
