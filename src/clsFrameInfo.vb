@@ -13,7 +13,7 @@ Friend Class clsFrameInfo
 	
 	Public Action As String = "" 'フォームのアクション
 
-    Private mHTMLItemsCollection As Collection
+    Private mHTMLItemsCollection As New Collection
     Private mDocument As Object
 	
 	Private mstrParentName As String = "" '登録時の親ウインドウ名。
@@ -24,7 +24,7 @@ Friend Class clsFrameInfo
 	
 	Public ReadOnly Property UserInfo() As clsUserInfo
 		Get
-			UserInfo = gobjCurrentUserInfo
+			UserInfo = ParentManager.UserInfo
 		End Get
 	End Property
 	
@@ -205,7 +205,7 @@ NextFormTag:
 		Dim result As Boolean
 		' Only manual mode rescans. Autoinput relies on the scan done when the document was set.
 		If InputMode = clsLink.InputModes.manualinput Then
-			result = InterpretHTML
+			InterpretHTML()
 		End If
 		
         For Each HTMLItems In mHTMLItemsCollection
@@ -234,7 +234,7 @@ NextFormTag:
 		Dim HTMLItems As clsHTMLItems
 		Dim result As Boolean
 		If (InputMode = clsLink.InputModes.manualinput) Or (InputMode = clsLink.InputModes.autoinput) Then
-			result = InterpretHTML
+			InterpretHTML()
 		End If
 		
 		If mHTMLItemsCollection Is Nothing = False Then

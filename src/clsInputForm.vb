@@ -131,8 +131,10 @@ Friend Class clsInputForm
 					CObj(Browser).Visible = True
 				Else
 					' The loop exits only when setting Visible leaves Err.Number at 0. Otherwise
-					' the object is dropped and a new one is fetched with GetObject.
+					' the object is dropped and a new one is fetched with GetObject. Err is
+					' cleared before each try.
 					Do
+						Err.Clear()
 						CObj(Browser).Visible = True
 						If Err.Number = 0 Then Exit Do
 						Browser = Nothing
@@ -158,9 +160,8 @@ Friend Class clsInputForm
 			mstrURL = Browser.Document.URL
 			If mstrURL = "" Then
 				If CObj(Browser).ReadyState >= SHDocVw.tagREADYSTATE.READYSTATE_INTERACTIVE Then
-					' This assignment goes through the URL setter, which navigates the browser to
-					' LocationURL. The property still returns "".
-					URL = Browser.LocationURL
+					' The browser's LocationURL is returned instead.
+					mstrURL = Browser.LocationURL
 				End If
 			End If
 		End Get
@@ -235,7 +236,7 @@ Friend Class clsInputForm
 				Navigate(Link.FrameURL, Flags, , URL)
 				Exit Sub
 			End If
-		ElseIf ((TargetFrameName = "" Or TargetFrameName = "new" Or TargetFrameName = "_brank" Or TargetFrameName = "sub") And pDisp Is Browser0 And mLink.InputMode = clsLink.InputModes.autoinput) AndAlso Not CompareURL(URL, Link.FrameURL) Then
+		ElseIf ((TargetFrameName = "" Or TargetFrameName = "new" Or TargetFrameName = "_blank" Or TargetFrameName = "sub") And pDisp Is Browser0 And mLink.InputMode = clsLink.InputModes.autoinput) AndAlso Not CompareURL(URL, Link.FrameURL) Then
 			If Link.NoHeaderFlag Or gblnNoHeader Then
 			Else
 				boolFirstNavigate = True
@@ -482,9 +483,11 @@ ErrorHandler:
 			lngRet = SendMessage(Browser0.HWND, 7, 0, 0)
 			For i = 1 To Len(vstrText)
 				strChar = Mid(vstrText, i, 1)
-				' Each character is sent as its Asc code in one WM_CHAR message.
+				' Each character is sent as its Asc code in WM_CHAR messages; a double-byte code
+				' goes as its lead byte, then its trail byte.
 				lngCharCode = Asc(strChar)
-				lngRet = SendMessage(Browser0.HWND, WM_CHAR, lngCharCode, 0)
+				If lngCharCode > 255 Then lngRet = SendMessage(Browser0.HWND, WM_CHAR, lngCharCode \ 256, 0)
+				lngRet = SendMessage(Browser0.HWND, WM_CHAR, lngCharCode And 255, 0)
 			Next
 		Catch ex As Exception
 		End Try
@@ -547,6 +550,7 @@ ErrorHandler:
             Else
                 ' Same reacquire loop as the URL setter.
                 Do
+                    Err.Clear()
                     CObj(Browser).Visible = True
                     If Err.Number = 0 Then Exit Do
                     Browser = Nothing
@@ -604,11 +608,11 @@ ErrorHandler:
         End If
         newstring = ""
         newstring = "Present"
-        ' Lowercases the whole link, including the address and any existing subject or body text.
-        ' This lowercased value is also what errHandler returns, for example when Users.Count is 0
-        ' and Mod divides by zero.
-        org = StrConv(org, vbLowerCase)
+        ' Subject and body are looked for in a lowercased copy; the link itself keeps its case.
+        ' errHandler returns the link as it came, for example when Users.Count is 0 and Mod
+        ' divides by zero.
         retstr = org
+        org = StrConv(org, vbLowerCase)
         If InStr(org, "?subject") > 0 Then
             subjectflag = True
             If InStr(org, "&body") > 0 Then
@@ -619,17 +623,17 @@ ErrorHandler:
         End If
         Dim idx As Short
         idx = c Mod Users.Count
-        ' "mailto:a@b" becomes "mailto:a@b?subject=Present&body=" followed by the mail info. When
-        ' a subject exists, a body is appended. When a body exists, "%20:" and the info are
-        ' appended to the end of the string.
+        ' "mailto:a@b" becomes "mailto:a@b?subject=Present&body=" followed by the mail info, with
+        ' "&" for "?" when the link has other parameters. When a subject exists, a body is
+        ' appended. When a body exists, "%20:" and the info are appended to the end of the string.
         If (Not (subjectflag) And (Not (bodyflag))) Then
-            retstr = retstr & "?subject=" & newstring & "&body=" & Users.Item(idx + 1).GetMailInfo
+            retstr = retstr & IIf(InStr(org, "?") > 0, "&", "?") & "subject=" & newstring & "&body=" & Users.Item(idx + 1).GetMailInfo
         ElseIf subjectflag And (Not (bodyflag)) Then
             retstr = retstr & "&body=" & Users.Item(idx + 1).GetMailInfo
         ElseIf subjectflag And bodyflag Then
             retstr = retstr & "%20:" & Users.Item(idx + 1).GetMailInfo
         ElseIf (Not (subjectflag) And bodyflag) Then
-            retstr = Replace(retstr, "?body=", "?subject=" & newstring & "&body=")
+            retstr = Replace(retstr, "?body=", "?subject=" & newstring & "&body=", , , CompareMethod.Text)
             retstr = retstr & "%20:" & Users.Item(idx + 1).GetMailInfo
         Else
             ModifyMailto = vbNullString
@@ -640,7 +644,7 @@ ErrorHandler:
         ModifyMailto = retstr
         Exit Function
 errHandler:
-        ModifyMailto = org
+        ModifyMailto = retstr
     End Function
 
     Private Function mobjSearchDoc(ByVal doc As Object, ByVal URL As String, ByVal cntfraorg As Integer) As Object
@@ -741,13 +745,15 @@ errHandler:
         On Error Resume Next
         If Link.NoHeaderFlag Or gblnNoHeader Then
             CurrentName = Browser.LocationName
-            ' When the page has no title, the name is taken from the window caption. The text
-            ' before "- Microsoft Internet" is kept.
+            ' When the page has no title, the name is taken from the window caption, which ends
+            ' at the first null character. The text before "- Microsoft Internet" is kept.
             If CurrentName = Browser.LocationURL Then
                 CurrentName = ""
                 notused = New String(Chr(0), 1024)
                 HWnd = Browser0.HWND
                 r = GetWindowText(HWnd, notused, Len(notused))
+                r = InStr(notused, Chr(0))
+                If r > 0 Then notused = Left(notused, r - 1)
                 r = InStr(notused, "- Microsoft Internet")
                 If r > 0 Then
                     notused = Left(notused, r - 1)

@@ -245,12 +245,12 @@ L0:
             End If
         End If
 
-' Reloading restarts here after the setup dialog. Users and Forms are rebuilt on every pass, so
-' all tracked forms are dropped.
+' Reloading restarts here after the setup dialog. Users are rebuilt on every pass; Forms is made
+' only once, so the tracked forms are kept when the user data is updated.
 NEXT_USER:
 
         Users = New Collection
-        Forms = New Collection
+        If Forms Is Nothing Then Forms = New Collection
 
         Dim u As clsUserInfo
         ' Profiles are read from the slots USER0 to USER9, so at most ten users are loaded.
@@ -374,7 +374,7 @@ NEXT_USER:
     End Sub
 
     ''' <summary>
-    ''' Only the first form in collection order that has a browser gets the text. Loop errors are
+    ''' Only the form with the given key gets the text, if it has a browser. Loop errors are
     ''' ignored.
     ''' </summary>
     Public Sub SetBrowserStatusBar(ByRef key As String, ByRef txt As String)
@@ -383,7 +383,7 @@ NEXT_USER:
         Dim i As Integer
         For i = 1 To Forms.Count()
             If Forms.Item(i) Is Nothing = False Then
-                If Forms.Item(i).Browser Is Nothing = False Then
+                If Forms.Item(i).key = key And Forms.Item(i).Browser Is Nothing = False Then
                     Forms.Item(i).Browser.StatusText = txt
                     Exit For
                 End If

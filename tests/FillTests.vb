@@ -91,6 +91,9 @@ Public Class FillTests
         Assert.Equal(Taro, Values(b.Document, FormFields))
         gfrmFloatMain.cmbUsers.SelectedIndex = 1
         Assert.Equal(Hanako, Values(b.Document, FormFields))
+        ' A fill for the first person fills with that person, though the combo shows another.
+        Module1.fMainForm.subUsersClick(0)
+        Assert.Equal(Taro, Values(b.Document, FormFields))
     End Sub
 
     <Theory>
@@ -154,6 +157,17 @@ Public Class FillTests
         Assert.EndsWith("|%20TEL%2003-1234-5678", url)
     End Sub
 
+    ''' <summary>In manual mode with auto input off, a frame that was never scanned fills nothing.</summary>
+    <Fact>
+    Public Sub FrameNeverScannedFillsNothingInManualMode()
+        Dim b = OpenBrowser(PagePath("form.html"))
+        gblnAuto = False
+        Dim frame As New clsFrameInfo With {.InputMode = clsLink.InputModes.manualinput, .ParentManager = New clsFrameManager}
+        frame.document = b.Document
+        Assert.False(frame.Fill())
+        Assert.Equal("", Value(b.Document, "sei"))
+    End Sub
+
     <Fact>
     Public Sub StatusLineFollowsTheAutoInputMode()
         Dim b = OpenBrowser()
@@ -165,10 +179,11 @@ Public Class FillTests
     End Sub
 
     <Fact>
-    Public Sub GoWithoutABrowserDoesNothing()
+    Public Sub GoOrNextUserWithoutABrowserDoesNothing()
         StartProgram()
         Ui.Watch(Function(t) DialogResult.OK)
         gfrmFloatMain.cmdInput.PerformClick()
+        Module1.fMainForm.mnuNextUser_Click(Nothing, EventArgs.Empty)
         Ui.Pump()
         Ui.StopWatching()
         Assert.Empty(Ui.Seen)
