@@ -40,6 +40,7 @@ Partial Friend Class clsHTMLItems
 					SelectJobOption = True
 					Exit Function
 				End If
+				intIndex = intIndex + 1
 			Next
 		ElseIf TypeName(obj) = "Collection" Then
 			intCount = obj.Count

@@ -37,7 +37,7 @@ Public Class FillTests
         Next
         IO.File.WriteAllText(UserDataIniFileName, String.Join(vbLf, {
             "[USER0]", "Visible=True", "Name1=山田", "Name2=太郎", "NameKana1=やまだ", "NameKana2=たろう",
-            "BirthYear=1980", "BirthMonth=7", "BirthDay=15", "Tel1=03", "Tel2=1234", "Tel3=5678", "Email1=taro", "Email2=example.com",
+            "BirthYear=1980", "BirthMonth=7", "BirthDay=15", "Job1=学生", "Tel1=03", "Tel2=1234", "Tel3=5678", "Email1=taro", "Email2=example.com",
             "[USER1]", "Visible=True", "Name1=佐藤", "Name2=花子", "NameKana1=さとう", "NameKana2=はなこ", "Female=True",
             "BirthYear=1981", "BirthMonth=12", "BirthDay=31", "Tel1=06", "Tel2=1111", "Tel3=2222", "Email1=hanako", "Email2=example.jp", "AddressID=1",
             "[ADDRESS]", "Zip1=100", "Zip2=0001", "Prefecture=東京都", "Address1=千代田区千代田1-1",
@@ -190,12 +190,13 @@ Public Class FillTests
     ''' <summary>
     ''' Name and kana in one field or two, zip and phone whole or in parts, e-mail whole or split
     ''' at @, birthday selects with units and padded values, sex radios labelled by LABEL, and a
-    ''' prefecture select keyed by name.
+    ''' prefecture select keyed by name; a job not offered.
     ''' </summary>
     <Theory>
     <InlineData("one.html", "name=山田　太郎", "kana=やまだ　たろう", "zip=100-0001", "tel=03-1234-5678", "mail=taro@example.com")>
     <InlineData("parts.html", "n1=山田", "n2=太郎", "k1=ヤマダ", "k2=タロウ", "z1=100", "z2=0001", "t1=03", "t2=1234", "t3=5678", "m1=taro", "m2=example.com")>
     <InlineData("choices.html", "y=1980", "m=07", "d=15", "s=m", "p=東京都")>
+    <InlineData("a_job_not_offered.html", "job=3")>
     Public Sub FieldsAreFilledByTheirLayout(page As String, ParamArray expected As String())
         Dim b = OpenBrowser(PagePath(page))
         StartProgram()
