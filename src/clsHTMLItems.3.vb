@@ -276,7 +276,7 @@ Partial Friend Class clsHTMLItems
             isConst = True
 
         ElseIf TelCollection.Count = 3 AndAlso items.Count = 3 Then
-            If hasOkWords Then
+            If Not hasOkWords Then
                 Me.FillingTags.Add(items.Item(1) & "=TEL1")
                 Me.FillingTags.Add(items.Item(2) & "=TEL2")
                 Me.FillingTags.Add(items.Item(3) & "=TEL3")
@@ -285,13 +285,14 @@ Partial Friend Class clsHTMLItems
                 Me.FillingTags.Add(items.Item(2) & "=TEL2_OR_MOBILE_TEL2")
                 Me.FillingTags.Add(items.Item(3) & "=TEL3_OR_MOBILE_TEL3")
             End If
+            isConst = True
 
         ElseIf items.Count >= 3 Then
             ' Three parts are filled when one block holds three or more fields, or two blocks hold
             ' six. For example, with six fields over two blocks, fields 1–3 get the parts and 4–6
             ' are left alone. Any other mix puts the whole number in the first field only.
             If TelCollection.Count = 1 Or (items.Count = 6 And TelCollection.Count = 2) Then
-                If hasOkWords Then
+                If Not hasOkWords Then
                     Me.FillingTags.Add(items.Item(1) & "=TEL1")
                     Me.FillingTags.Add(items.Item(2) & "=TEL2")
                     Me.FillingTags.Add(items.Item(3) & "=TEL3")

@@ -204,4 +204,19 @@ Public Class FillTests
         Dim names = expected.Select(Function(e) e.Split("="c)(0))
         Assert.Equal(expected, names.Select(Function(n) n & "=" & Value(b.Document, n)))
     End Sub
+
+    ''' <summary>
+    ''' A person with only a mobile phone: the number goes into phone parts whose wording allows a
+    ''' mobile, and only there.
+    ''' </summary>
+    <Theory>
+    <InlineData("a_tel_parts_mobile_ok.html", "03", "1234", "5678")>
+    <InlineData("a_tel_parts.html", "", "", "")>
+    Public Sub MobileNumberFillsOnlyPhoneFieldsThatAllowIt(page As String, ParamArray expected As String())
+        IO.File.WriteAllText(UserDataIniFileName, IO.File.ReadAllText(UserDataIniFileName).Replace("Tel", "MobileTel"))
+        Dim b = OpenBrowser(PagePath(page))
+        StartProgram()
+        gfrmFloatMain.cmdInput.PerformClick()
+        Assert.Equal(expected, Values(b.Document, {"t1", "t2", "t3"}))
+    End Sub
 End Class
