@@ -137,6 +137,8 @@ Partial Friend Class clsHTMLItems
 			ElseIf tags2.Count = 3 Then
 				FillingTags.Add(tags2(1) & "=NAME1")
 				FillingTags.Add(tags2(2) & "=NAME2")
+				FillingTags.Add(tags2(3) & "=NAME" & Kmode)
+				added = True
 			ElseIf tags2.Count = 4 Then
 				FillingTags.Add(tags2(1) & "=NAME1")
 				FillingTags.Add(tags2(2) & "=NAME2")
