@@ -310,9 +310,9 @@ Partial Friend Class clsHTMLItems
                 mobjHTMLSelectionCur = New HTMLSelection
                 mobjHTMLSelectionCur.Text = token
                 strID = GetTagValue(token, "name")
-                ' SortedList.Add throws on a duplicate key, so two SELECTs with the same name in
-                ' one document raise an error here. The SELECT tag itself stays in the stream.
-                mcolHTMLSelctions.Add(strID, mobjHTMLSelectionCur)
+                ' The first SELECT with a name is kept; a later one with the same name, or a second
+                ' one without a name, is not listed. The SELECT tag itself stays in the stream.
+                If Not mcolHTMLSelctions.ContainsKey(strID) Then mcolHTMLSelctions.Add(strID, mobjHTMLSelectionCur)
             Case "LABEL"
                 ''''''''''''''''''''''''''''
                 mblnInLabel = True
