@@ -51,7 +51,7 @@ Partial Class clsHTMLItems
         inti = InStr(strHTML, key)
 
         If inti <= 0 Then
-            strHTML = RemoveOptionSpaces(strTextOrigSJIS)
+            strHTML = RemoveOptionSpaces(strHTML)
             inti = InStr(strHTML, key)
         End If
 

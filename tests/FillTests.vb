@@ -191,7 +191,7 @@ Public Class FillTests
     ''' Name and kana in one field or two, zip and phone whole or in parts, e-mail whole or split
     ''' at @, birthday selects with units and padded values, sex radios labelled by LABEL, and a
     ''' prefecture select keyed by name; a job not offered, kana after the name parts, unnamed
-    ''' selects.
+    ''' selects and a month list in full-width digits.
     ''' </summary>
     <Theory>
     <InlineData("one.html", "name=山田　太郎", "kana=やまだ　たろう", "zip=100-0001", "tel=03-1234-5678", "mail=taro@example.com")>
@@ -200,6 +200,7 @@ Public Class FillTests
     <InlineData("a_job_not_offered.html", "job=3")>
     <InlineData("a_kana_after_name_parts.html", "n1=山田", "n2=太郎", "k=ヤマダ　タロウ")>
     <InlineData("a_unnamed_selects.html", "name=山田　太郎")>
+    <InlineData("a_month_list_full_width.html", "m=７月")>
     Public Sub FieldsAreFilledByTheirLayout(page As String, ParamArray expected As String())
         Dim b = OpenBrowser(PagePath(page))
         StartProgram()
