@@ -83,9 +83,9 @@ Partial Class clsHTMLItems
 
             ' MSHTML may write attribute values with or without quotes. Without quotes, the value
             ' ends at the first space, as in value=13 selected.
-            If strValue.StartsWith("""") AndAlso strValue.EndsWith("""") Then
+            If strValue.StartsWith("""") AndAlso InStr(2, strValue, """") > 0 Then
 
-                strValue = Mid(strValue, 2, Len(strValue) - 2)
+                strValue = Mid(strValue, 2, InStr(2, strValue, """") - 2)
             Else
                 inti = InStr(strValue, (" "))
 
