@@ -532,7 +532,7 @@ ErrorHandler:
 				ElseIf strType = "image" Then
 					strAttr = GetTagValue(strToken, "alt")
 					If strAttr <> "" Then
-						AddToken(strToken)
+						AddToken(strAttr)
 					End If
 				ElseIf strType = "button" Then
 					If InStr(GetTagValue(strToken, "value"), "〒") > 0 Then
