@@ -459,6 +459,7 @@ Partial Friend Class clsHTMLItems
                 ' high type gives up the shared block.
                 If vblnConfirm AndAlso objBlockCheckUnion.EmailConfirm AndAlso Not blnFirst Then
                     colLow.Remove(1)
+                    blnSolveConflict = True
                 ElseIf colHigh.Item(1) = colLow.Item(1) Then
                     colHigh.Remove(1)
                     blnSolveConflict = True
@@ -477,6 +478,7 @@ Partial Friend Class clsHTMLItems
                 ' low type gives up the shared one.
                 If vblnConfirm AndAlso objBlockCheckUnion.EmailConfirm AndAlso Not blnFirst Then
                     colHigh.Remove(1)
+                    blnSolveConflict = True
                 ElseIf colHigh.Item(1) = colLow.Item(1) Then
                     colLow.Remove(1)
                     blnSolveConflict = True
