@@ -211,10 +211,11 @@ Public Class FillTests
 
     ''' <summary>
     ''' A person with only a mobile phone: the number goes into phone parts whose wording allows a
-    ''' mobile, and only there.
+    ''' mobile, in one row or in rows of their own, and only there.
     ''' </summary>
     <Theory>
     <InlineData("a_tel_parts_mobile_ok.html", "03", "1234", "5678")>
+    <InlineData("a_tel_rows_mobile_ok.html", "03", "1234", "5678")>
     <InlineData("a_tel_parts.html", "", "", "")>
     Public Sub MobileNumberFillsOnlyPhoneFieldsThatAllowIt(page As String, ParamArray expected As String())
         IO.File.WriteAllText(UserDataIniFileName, IO.File.ReadAllText(UserDataIniFileName).Replace("Tel", "MobileTel"))
