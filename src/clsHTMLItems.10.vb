@@ -40,6 +40,7 @@ Partial Friend Class clsHTMLItems
 					SelectJobOption = True
 					Exit Function
 				End If
+				intIndex = intIndex + 1
 			Next
 		ElseIf TypeName(obj) = "Collection" Then
 			intCount = obj.Count
@@ -531,7 +532,7 @@ ErrorHandler:
 				ElseIf strType = "image" Then
 					strAttr = GetTagValue(strToken, "alt")
 					If strAttr <> "" Then
-						AddToken(strToken)
+						AddToken(strAttr)
 					End If
 				ElseIf strType = "button" Then
 					If InStr(GetTagValue(strToken, "value"), "〒") > 0 Then

@@ -51,7 +51,7 @@ Partial Class clsHTMLItems
         inti = InStr(strHTML, key)
 
         If inti <= 0 Then
-            strHTML = RemoveOptionSpaces(strTextOrigSJIS)
+            strHTML = RemoveOptionSpaces(strHTML)
             inti = InStr(strHTML, key)
         End If
 
@@ -83,9 +83,9 @@ Partial Class clsHTMLItems
 
             ' MSHTML may write attribute values with or without quotes. Without quotes, the value
             ' ends at the first space, as in value=13 selected.
-            If strValue.StartsWith("""") AndAlso strValue.EndsWith("""") Then
+            If strValue.StartsWith("""") AndAlso InStr(2, strValue, """") > 0 Then
 
-                strValue = Mid(strValue, 2, Len(strValue) - 2)
+                strValue = Mid(strValue, 2, InStr(2, strValue, """") - 2)
             Else
                 inti = InStr(strValue, (" "))
 

@@ -37,7 +37,7 @@ Public Class FillTests
         Next
         IO.File.WriteAllText(UserDataIniFileName, String.Join(vbLf, {
             "[USER0]", "Visible=True", "Name1=山田", "Name2=太郎", "NameKana1=やまだ", "NameKana2=たろう",
-            "BirthYear=1980", "BirthMonth=7", "BirthDay=15", "Tel1=03", "Tel2=1234", "Tel3=5678", "Email1=taro", "Email2=example.com",
+            "BirthYear=1980", "BirthMonth=7", "BirthDay=15", "Job1=学生", "Tel1=03", "Tel2=1234", "Tel3=5678", "Email1=taro", "Email2=example.com",
             "[USER1]", "Visible=True", "Name1=佐藤", "Name2=花子", "NameKana1=さとう", "NameKana2=はなこ", "Female=True",
             "BirthYear=1981", "BirthMonth=12", "BirthDay=31", "Tel1=06", "Tel2=1111", "Tel3=2222", "Email1=hanako", "Email2=example.jp", "AddressID=1",
             "[ADDRESS]", "Zip1=100", "Zip2=0001", "Prefecture=東京都", "Address1=千代田区千代田1-1",
@@ -206,7 +206,8 @@ Public Class FillTests
     ''' Name and kana in one field or two, zip and phone whole or in parts, e-mail whole or split
     ''' at @, birthday selects with units and padded values, sex radios labelled by LABEL, a
     ''' prefecture select keyed by name, an age select of single ages below a range, and after an
-    ''' era select the era year in one select or split in two.
+    ''' era select the era year in one select or split in two; a job not offered, kana after the
+    ''' name parts, unnamed selects and a month list in full-width digits.
     ''' </summary>
     <Theory>
     <InlineData("one.html", "name=山田　太郎", "kana=やまだ　たろう", "zip=100-0001", "tel=03-1234-5678", "mail=taro@example.com")>
@@ -215,6 +216,10 @@ Public Class FillTests
     <InlineData("singleages.html", "a=20")>
     <InlineData("b_era_year_select.html", "g=昭和", "y=55")>
     <InlineData("b_era_year_split.html", "g=昭和", "y1=5", "y2=5", "m=7", "d=15")>
+    <InlineData("a_job_not_offered.html", "job=3")>
+    <InlineData("a_kana_after_name_parts.html", "n1=山田", "n2=太郎", "k=ヤマダ　タロウ")>
+    <InlineData("a_unnamed_selects.html", "name=山田　太郎")>
+    <InlineData("a_month_list_full_width.html", "m=７月")>
     Public Sub FieldsAreFilledByTheirLayout(page As String, ParamArray expected As String())
         Dim b = OpenBrowser(PagePath(page))
         StartProgram()
@@ -279,5 +284,21 @@ Public Class FillTests
                         Return n & "=" & Value(b.Document, n)
                     End Function
         Assert.Equal(expected, expected.Select(Function(e) shown(e.Split("="c)(0))))
+    End Sub
+
+    ''' <summary>
+    ''' A person with only a mobile phone: the number goes into phone parts whose wording allows a
+    ''' mobile, in one row or in rows of their own, and only there.
+    ''' </summary>
+    <Theory>
+    <InlineData("a_tel_parts_mobile_ok.html", "03", "1234", "5678")>
+    <InlineData("a_tel_rows_mobile_ok.html", "03", "1234", "5678")>
+    <InlineData("a_tel_parts.html", "", "", "")>
+    Public Sub MobileNumberFillsOnlyPhoneFieldsThatAllowIt(page As String, ParamArray expected As String())
+        IO.File.WriteAllText(UserDataIniFileName, IO.File.ReadAllText(UserDataIniFileName).Replace("Tel", "MobileTel"))
+        Dim b = OpenBrowser(PagePath(page))
+        StartProgram()
+        gfrmFloatMain.cmdInput.PerformClick()
+        Assert.Equal(expected, Values(b.Document, {"t1", "t2", "t3"}))
     End Sub
 End Class
