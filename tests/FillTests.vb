@@ -214,12 +214,12 @@ Public Class FillTests
     <InlineData("parts.html", "n1=山田", "n2=太郎", "k1=ヤマダ", "k2=タロウ", "z1=100", "z2=0001", "t1=03", "t2=1234", "t3=5678", "m1=taro", "m2=example.com")>
     <InlineData("choices.html", "y=1980", "m=07", "d=15", "s=m", "p=東京都")>
     <InlineData("singleages.html", "a=20")>
-    <InlineData("b_era_year_select.html", "g=昭和", "y=55")>
-    <InlineData("b_era_year_split.html", "g=昭和", "y1=5", "y2=5", "m=7", "d=15")>
-    <InlineData("a_job_not_offered.html", "job=3")>
-    <InlineData("a_kana_after_name_parts.html", "n1=山田", "n2=太郎", "k=ヤマダ　タロウ")>
-    <InlineData("a_unnamed_selects.html", "name=山田　太郎")>
-    <InlineData("a_month_list_full_width.html", "m=７月")>
+    <InlineData("era_year_select.html", "g=昭和", "y=55")>
+    <InlineData("era_year_split.html", "g=昭和", "y1=5", "y2=5", "m=7", "d=15")>
+    <InlineData("job_not_offered.html", "job=3")>
+    <InlineData("kana_after_name_parts.html", "n1=山田", "n2=太郎", "k=ヤマダ　タロウ")>
+    <InlineData("unnamed_selects.html", "name=山田　太郎")>
+    <InlineData("month_list_full_width.html", "m=７月")>
     Public Sub FieldsAreFilledByTheirLayout(page As String, ParamArray expected As String())
         Dim b = OpenBrowser(PagePath(page))
         StartProgram()
@@ -266,7 +266,7 @@ Public Class FillTests
     <InlineData("FillBirthYearType", "era", "BIRTHYEARTYPE", "era=西暦")>
     <InlineData("FillAgeObj", "age", "30", "age=1")>
     Public Sub FillersCheckOrSelectTheWantedChoice(filler As String, field As String, wanted As String, ParamArray expected As String())
-        Dim b = OpenBrowser(PagePath("b_choice_fillers.html"))
+        Dim b = OpenBrowser(PagePath("choice_fillers.html"))
         StartProgram()
         Dim items As New clsHTMLItems With {.UserInfo = gobjCurrentUserInfo}
         Dim fill = GetType(clsHTMLItems).GetMethod(filler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
@@ -291,9 +291,9 @@ Public Class FillTests
     ''' mobile, in one row or in rows of their own, and only there.
     ''' </summary>
     <Theory>
-    <InlineData("a_tel_parts_mobile_ok.html", "03", "1234", "5678")>
-    <InlineData("a_tel_rows_mobile_ok.html", "03", "1234", "5678")>
-    <InlineData("a_tel_parts.html", "", "", "")>
+    <InlineData("tel_parts_mobile_ok.html", "03", "1234", "5678")>
+    <InlineData("tel_rows_mobile_ok.html", "03", "1234", "5678")>
+    <InlineData("tel_parts.html", "", "", "")>
     Public Sub MobileNumberFillsOnlyPhoneFieldsThatAllowIt(page As String, ParamArray expected As String())
         IO.File.WriteAllText(UserDataIniFileName, IO.File.ReadAllText(UserDataIniFileName).Replace("Tel", "MobileTel"))
         Dim b = OpenBrowser(PagePath(page))
