@@ -1533,7 +1533,7 @@ Done:
                 Text = ReplaceMultiToNull(Text, Dic.MOBILE_OK_WORDS_C)
                 tyoseiteki = InstrMulti(Text, "メールアドレス,メ－ルアドレス,メイルアドレス,ﾒｰﾙｱﾄﾞﾚｽ,ﾒ-ﾙｱﾄﾞﾚｽ,ﾒｲﾙｱﾄﾞﾚｽ,メール,メ－ル,メイル,ﾒｰﾙ,ﾒ-ﾙ,ﾒｲﾙ,メルアド,ﾒﾙｱﾄﾞ,ｍａｉｌ,ＭＡＩＬ,mail,e-mail,email", "勤務", "携帯電話は不可", "携帯電話番号", "配送先", "携帯電話,携帯,けーたい,ケータイ,ｹｰﾀｲ")
                 If InStr(Text, "自宅電話") > 0 Then
-                    If InstrMulti(Text, "または", "又は", "でもOK", "でもよい") > 0 AndAlso InstrMulti(Text, "携帯電話,携帯,けーたい,ケータイ,ｹｰﾀｲ") > 0 Then
+                    If InstrMulti(Text, "または", "又は", "でもok", "でもよい") > 0 AndAlso InstrMulti(Text, "携帯電話,携帯,けーたい,ケータイ,ｹｰﾀｲ") > 0 Then
                         tyoseiteki = 0
                     End If
                 End If
