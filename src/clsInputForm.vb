@@ -478,9 +478,9 @@ ErrorHandler:
         Dim strChar As String
 		Dim lngCharCode As Integer
         Try
-			' Message 7 is sent once to the browser window before the characters. Failures are
+			' WM_SETFOCUS is sent once to the browser window before the characters. Failures are
 			' swallowed by the Catch.
-			lngRet = SendMessage(Browser0.HWND, 7, 0, 0)
+			lngRet = SendMessage(Browser0.HWND, WM_SETFOCUS, 0, 0)
 			For i = 1 To Len(vstrText)
 				strChar = Mid(vstrText, i, 1)
 				' Each character is sent as its Asc code in WM_CHAR messages; a double-byte code
