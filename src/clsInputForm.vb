@@ -741,7 +741,7 @@ errHandler:
         Dim txt As String
         Dim HWnd As Integer
         Dim r As Integer
-        Dim notused As String
+        Dim strCaption As String
         On Error Resume Next
         If Link.NoHeaderFlag Or gblnNoHeader Then
             CurrentName = Browser.LocationName
@@ -749,16 +749,16 @@ errHandler:
             ' at the first null character. The text before "- Microsoft Internet" is kept.
             If CurrentName = Browser.LocationURL Then
                 CurrentName = ""
-                notused = New String(Chr(0), 1024)
+                strCaption = New String(Chr(0), 1024)
                 HWnd = Browser0.HWND
-                r = GetWindowText(HWnd, notused, Len(notused))
-                r = InStr(notused, Chr(0))
-                If r > 0 Then notused = Left(notused, r - 1)
-                r = InStr(notused, "- Microsoft Internet")
+                r = GetWindowText(HWnd, strCaption, Len(strCaption))
+                r = InStr(strCaption, Chr(0))
+                If r > 0 Then strCaption = Left(strCaption, r - 1)
+                r = InStr(strCaption, "- Microsoft Internet")
                 If r > 0 Then
-                    notused = Left(notused, r - 1)
+                    strCaption = Left(strCaption, r - 1)
                 End If
-                CurrentName = notused
+                CurrentName = strCaption
             End If
         Else
             CurrentName = DestName
