@@ -148,8 +148,7 @@ NextFormTag:
                 ' to the manager.
                 If Me.InputMode = clsLink.InputModes.autoinput Then
 
-                    Dim interfresult As Object = Me.InterpretHTML(True)
-                    If CBool(interfresult) = True Then
+                    If Me.InterpretHTML(True) = True Then
                         Dim fillresult As Boolean = Me.Fill
                         ParentManager.PassFillResult(fillresult)
                     End If
