@@ -127,7 +127,7 @@ NextFormTag:
             ' since the last read, for example 120 stored and 135 now. Otherwise only the
             ' reference is swapped. Any error ends the setter silently.
             Dim NeedsAgain As Boolean
-            On Error GoTo NeedAgain
+            On Error GoTo ErrorHandler
             ' Setting a document always marks the frame as an input target.
             Me.Active = True
 
@@ -161,7 +161,7 @@ NextFormTag:
             End If
             Exit Property
 
-NeedAgain:
+ErrorHandler:
         End Set
 	End Property
 
@@ -169,11 +169,11 @@ NeedAgain:
 	Public ReadOnly Property IsOpened() As Boolean
 		Get
 
-            On Error GoTo NextFormTag
+            On Error GoTo NotOpened
 
             ' An empty recorded parent name counts as not open.
             If mstrParentName = "" Then
-                GoTo NextFormTag
+                GoTo NotOpened
             End If
 
             If mstrGetParentWindowName() = mstrParentName Then
@@ -183,7 +183,7 @@ NeedAgain:
             End If
 			Exit Property
 
-NextFormTag: 
+NotOpened: 
             IsOpened = False
         End Get
 	End Property

@@ -20,7 +20,7 @@ Friend Class clsFrameManager
         Dim frame As clsFrameInfo
         Dim str As String
         str = ""
-        On Error GoTo NextFrameLoop
+        On Error GoTo ErrorHandler
 
         If IsNothing(doc) Then Exit Function
 
@@ -49,7 +49,7 @@ Friend Class clsFrameManager
 
         frames.Add(frame)
 
-NextFrameLoop:
+ErrorHandler:
     End Function
 
     Public ReadOnly Property ActiveCount() As Integer
