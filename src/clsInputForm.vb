@@ -606,7 +606,6 @@ ErrorHandler:
             ModifyMailto = org
             Exit Function
         End If
-        newstring = ""
         newstring = "Present"
         ' Subject and body are looked for in a lowercased copy; the link itself keeps its case.
         ' errHandler returns the link as it came, for example when Users.Count is 0 and Mod

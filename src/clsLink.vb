@@ -220,7 +220,6 @@ Friend Class clsLink
 		' *********************************************************************
 		Dim appname As String
 		Dim rc As Object
-		appname = ""
 		appname = id
 		' CInt(Nothing) is 0, so key and value go as null, which for the Windows profile API
 		' removes the whole section.
@@ -237,7 +236,6 @@ Friend Class clsLink
 		' *********************************************************************
 		Dim res As Integer
 		Dim allnames As String
-		allnames = ""
 		' Section names come back separated by null characters in this 10240-character buffer; the
 		' unused tail is returned too and names past the buffer are cut off, so callers must split
 		' and trim.
