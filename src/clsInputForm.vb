@@ -478,9 +478,9 @@ ErrorHandler:
         Dim strChar As String
 		Dim lngCharCode As Integer
         Try
-			' Message 7 is sent once to the browser window before the characters. Failures are
+			' WM_SETFOCUS is sent once to the browser window before the characters. Failures are
 			' swallowed by the Catch.
-			lngRet = SendMessage(Browser0.HWND, 7, 0, 0)
+			lngRet = SendMessage(Browser0.HWND, WM_SETFOCUS, 0, 0)
 			For i = 1 To Len(vstrText)
 				strChar = Mid(vstrText, i, 1)
 				' Each character is sent as its Asc code in WM_CHAR messages; a double-byte code
@@ -606,7 +606,6 @@ ErrorHandler:
             ModifyMailto = org
             Exit Function
         End If
-        newstring = ""
         newstring = "Present"
         ' Subject and body are looked for in a lowercased copy; the link itself keeps its case.
         ' errHandler returns the link as it came, for example when Users.Count is 0 and Mod
@@ -741,7 +740,7 @@ errHandler:
         Dim txt As String
         Dim HWnd As Integer
         Dim r As Integer
-        Dim notused As String
+        Dim strCaption As String
         On Error Resume Next
         If Link.NoHeaderFlag Or gblnNoHeader Then
             CurrentName = Browser.LocationName
@@ -749,16 +748,16 @@ errHandler:
             ' at the first null character. The text before "- Microsoft Internet" is kept.
             If CurrentName = Browser.LocationURL Then
                 CurrentName = ""
-                notused = New String(Chr(0), 1024)
+                strCaption = New String(Chr(0), 1024)
                 HWnd = Browser0.HWND
-                r = GetWindowText(HWnd, notused, Len(notused))
-                r = InStr(notused, Chr(0))
-                If r > 0 Then notused = Left(notused, r - 1)
-                r = InStr(notused, "- Microsoft Internet")
+                r = GetWindowText(HWnd, strCaption, Len(strCaption))
+                r = InStr(strCaption, Chr(0))
+                If r > 0 Then strCaption = Left(strCaption, r - 1)
+                r = InStr(strCaption, "- Microsoft Internet")
                 If r > 0 Then
-                    notused = Left(notused, r - 1)
+                    strCaption = Left(strCaption, r - 1)
                 End If
-                CurrentName = notused
+                CurrentName = strCaption
             End If
         Else
             CurrentName = DestName
