@@ -9,7 +9,7 @@ Partial Friend Class frmFloatMain
     Private Shared m_vb6FormDefInstance As frmFloatMain
     Private Shared m_InitializingDefInstance As Boolean
 
-    Private mblnIngsunInitUser As Boolean
+    Private mblnIngsubInitUser As Boolean
 
     Public Shared Property DefInstance() As frmFloatMain
         Get
@@ -100,9 +100,9 @@ Partial Friend Class frmFloatMain
         msubUpdateUser(objUser)
 
         Activate()
-        ' The selection is passed to fMainForm only when gblnAuto is set and mblnIngsunInitUser is
+        ' The selection is passed to fMainForm only when gblnAuto is set and mblnIngsubInitUser is
         ' not. The buttons are still refreshed in either case.
-        If Not mblnIngsunInitUser AndAlso gblnAuto Then
+        If Not mblnIngsubInitUser AndAlso gblnAuto Then
             With cmbUsers
                 fMainForm.subUsersClick(.SelectedIndex)
             End With

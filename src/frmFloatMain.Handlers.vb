@@ -247,7 +247,7 @@ Partial Friend Class frmFloatMain
         msubUpdateComments()
 
         'ユーザーのコンボボックス
-        gsunInitUsers()
+        gsubInitUsers()
     End Sub
     Private Sub msubUpdateComments()
         Dim strCaption As String
@@ -261,13 +261,13 @@ Partial Friend Class frmFloatMain
         Next
     End Sub
 
-    Public Sub gsunInitUsers()
+    Public Sub gsubInitUsers()
         Dim intI As Integer
         Dim lclsUserInfo As clsUserInfo
 
         ' The flag stays True for the whole rebuild, including the SelectedIndex change at the
         ' end.
-        mblnIngsunInitUser = True
+        mblnIngsubInitUser = True
         cmbUsers.Items.Clear()
         ' Users is indexed from 1, so combo index 0 is user 1. With no users nothing is selected.
         For intI = 1 To Users.Count
@@ -277,7 +277,7 @@ Partial Friend Class frmFloatMain
         If Users.Count >= 1 Then
             cmbUsers.SelectedIndex = 0
         End If
-        mblnIngsunInitUser = False
+        mblnIngsubInitUser = False
     End Sub
 
 
@@ -418,12 +418,12 @@ Partial Friend Class frmFloatMain
         Dim lngIndex As Integer
         frm = New frmSetupMain()
         On Error Resume Next
-        ' The selection is read before the dialog because gsunInitUsers resets it to index 0. It
+        ' The selection is read before the dialog because gsubInitUsers resets it to index 0. It
         ' is restored only if that index still exists after the list is rebuilt.
         lngIndex = cmbUsers.SelectedIndex
         frm.ShowDialog()
         If frm.DialogResult = DialogResult.OK Then
-            gsunInitUsers()
+            gsubInitUsers()
             msubUpdateComments()
             If (0 <= lngIndex) And (lngIndex <= cmbUsers.Items.Count - 1) Then
                 cmbUsers.SelectedIndex = lngIndex

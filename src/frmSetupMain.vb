@@ -113,7 +113,7 @@ Partial Friend Class frmSetupMain
 		Call fMainForm.UpdateUserData()
 		
 		If gblnHideBar Then
-			Call frmFloatMain.DefInstance.gsunInitUsers()
+			Call frmFloatMain.DefInstance.gsubInitUsers()
 		End If
 		
 		If Not StoreComments() Then Exit Sub
