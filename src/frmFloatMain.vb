@@ -91,6 +91,5 @@ Partial Friend Class frmFloatMain
     ''' Starts False, so the clipboard is not shown until this is set.
     ''' </summary>
     Dim mblnShowClipBoard As Boolean
-    Dim mblnDormevikInitUser As Boolean = False
 
 End Class
