@@ -254,7 +254,7 @@ NEXT_USER:
 
         Dim u As clsUserInfo
         ' Profiles are read from the slots USER0 to USER9, so at most ten users are loaded.
-        For i = 0 To 9
+        For i = 0 To FAMILY_MAX
             u = New clsUserInfo
 
             u.tag = "USER" & CStr(i)

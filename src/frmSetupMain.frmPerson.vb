@@ -153,7 +153,7 @@ Partial Friend Class frmSetupMain
 
         ' Ten fixed slots, 0 to 9, each person paired with the address of the same index; a
         ' failure in one slot does not stop the others.
-        For snPerson = 0 To 9
+        For snPerson = 0 To FAMILY_MAX
             ReadAPersonData(snPerson)
             ReadAnAddressData(snPerson)
         Next
@@ -168,7 +168,7 @@ Partial Friend Class frmSetupMain
         On Error GoTo WriteError
         System.IO.File.OpenWrite(UserDataIniFileName).Close()
 
-        For snPerson = 0 To 9
+        For snPerson = 0 To FAMILY_MAX
             WriteAPersonData(snPerson)
             WriteAnAddressData(snPerson)
         Next

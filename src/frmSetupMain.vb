@@ -383,7 +383,7 @@ Partial Friend Class frmSetupMain
 		_frames_1.Text = ""
 		
 		' Exactly ten persons are listed, so Persons must hold at least indices 0 through 9.
-		For cnt = 0 To 9
+		For cnt = 0 To FAMILY_MAX
 			cmbPerson.Items.Add(CStr(cnt) & " - " & Persons(cnt).FullName)
 		Next cnt
 		cmbPerson.SelectedIndex = 0
@@ -406,7 +406,7 @@ Partial Friend Class frmSetupMain
 		Next
 		cmbJob2.SelectedIndex = 0
 		
-		For cnt = 0 To 9
+		For cnt = 0 To FAMILY_MAX
 			cmbAddress.Items.Add(CStr(cnt) & " - " & Addresses(cnt).Address)
 		Next cnt
 		cmbAddress.SelectedIndex = 0
@@ -417,7 +417,7 @@ Partial Friend Class frmSetupMain
 		
 		_frames_2.Text = ""
 		
-		For cnt = 0 To 9
+		For cnt = 0 To FAMILY_MAX
 			cmbAddressSel.Items.Add(CStr(cnt) & " - " & Addresses(cnt).Address)
 		Next cnt
 		cmbAddressSel.SelectedIndex = 0
