@@ -255,7 +255,7 @@ Partial Friend Class frmFloatMain
         strCaption = ""
         ' CAPTIONn maps to cmdText(n + 29), so CAPTION1 goes to cmdText(30) and CAPTION30 to
         ' cmdText(59). A missing key gives an empty caption and tooltip.
-        For intI = 1 To 30
+        For intI = 1 To COMMENS_COUNT_C
             strCaption = GetProfileStr(SystemIniFileName, "CLIP", "CAPTION" & CStr(intI), "")
             msubSetCaptionTooltip(cmdText(intI + 30 - 1), strCaption, True)
         Next

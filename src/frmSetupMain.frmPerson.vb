@@ -298,7 +298,7 @@ WriteError:
         System.IO.File.OpenWrite(strEntry).Close()
         ' Writes exactly 30 keys, CAPTION1 to CAPTION30, in section CLIP, with list index 0 going
         ' to CAPTION1. The list must hold at least 30 items, which RestoreComments provides.
-        For intIndex = 1 To 30
+        For intIndex = 1 To COMMENS_COUNT_C
             strItem = lstComments.Items.Item(intIndex - 1)
             Module1.WriteProfileStr(strEntry, "CLIP", "CAPTION" & CStr(intIndex), strItem, "")
         Next intIndex
@@ -316,7 +316,7 @@ WriteError:
 
         strEntry = SystemIniFileName
         lstComments.Items.Clear()
-        For intIndex = 1 To 30
+        For intIndex = 1 To COMMENS_COUNT_C
             ' Missing keys load as "", so the list always has 30 entries.
             strItem = Module1.GetProfileStr(strEntry, "CLIP", "CAPTION" & CStr(intIndex), "")
             lstComments.Items.Add(strItem)
