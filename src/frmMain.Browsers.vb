@@ -344,7 +344,7 @@ NEXT_USER:
         ' Without a link, only the version text is written.
         If fm.Link Is Nothing = False Then
             '自動入力モードなのか手動入力モードなのかステータスバーに表示する
-            Select Case CType(fm.Link, clsLink).InputMode
+            Select Case fm.Link.InputMode
                 Case clsLink.InputModes.autoinput
                     ' For a blank destination, the mode is shown without a URL.
                     If InStr(fm.DestURL, "about:blank") > 0 Then

@@ -241,7 +241,7 @@ Partial Friend Class frmSetupMain
 		Dim Dummy As Object
 		Dim r As Short
 		On Error Resume Next
-		r = winapi.OSWinHelp(CInt(Me.Handle.ToInt32), CStr("aibar.hlp"), CShort(&H105), CInt(Dummy))
+		r = winapi.OSWinHelp(Me.Handle.ToInt32, "aibar.hlp", CShort(&H105), CInt(Dummy))
 		If Err.Number Then
 			MsgBox(Err.Description)
 		End If
@@ -255,7 +255,7 @@ Partial Friend Class frmSetupMain
 		Dim Dummy As Object
 		Dim r As Short
 		On Error Resume Next
-		r = winapi.OSWinHelp(CInt(Me.Handle.ToInt32), CStr("aibar.hlp"), CInt(3), CInt(Dummy))
+		r = winapi.OSWinHelp(Me.Handle.ToInt32, "aibar.hlp", 3, CInt(Dummy))
 		If Err.Number Then
 			MsgBox(Err.Description)
 		End If
