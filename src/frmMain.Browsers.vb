@@ -172,7 +172,6 @@ Partial Class frmMain
             l.ChildNoHeaderFlag = True
         End If
         f.Link = l
-        boolJustCreateBrowser = False
         ' The flag must be True before GetObject. Creating the browser raises a window
         ' registration, and that check has to see the flag.
         boolJustCreateBrowser = True
@@ -431,7 +430,6 @@ L0:
         Dim FileNameMain As String
         Dim FileNameExt As String
         Dim FileNameSeq As Short
-        Dim ret As String
         Dim posExt As Short
 
         On Error Resume Next
@@ -444,8 +442,7 @@ L0:
         If Err.Number = 53 Then
             'ファイルが存在しない
             Err.Clear()
-            ret = ".\icons\" & FileName
-            MakeLocalIconFileName = ret
+            MakeLocalIconFileName = ".\icons\" & FileName
             Exit Function
         End If
         ' Only error 53 counts as free. Any other FileLen error is cleared and the name is treated
@@ -467,8 +464,7 @@ L0:
             If Err.Number = 53 Then
                 'ファイルが存在しない
                 Err.Clear()
-                ret = ".\icons\" & FileNameMain & CStr(FileNameSeq) & FileNameExt
-                MakeLocalIconFileName = ret
+                MakeLocalIconFileName = ".\icons\" & FileNameMain & CStr(FileNameSeq) & FileNameExt
                 Exit Function
             End If
             Err.Clear()
