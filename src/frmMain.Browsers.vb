@@ -172,7 +172,6 @@ Partial Class frmMain
             l.ChildNoHeaderFlag = True
         End If
         f.Link = l
-        boolJustCreateBrowser = False
         ' The flag must be True before GetObject. Creating the browser raises a window
         ' registration, and that check has to see the flag.
         boolJustCreateBrowser = True
@@ -254,7 +253,7 @@ NEXT_USER:
 
         Dim u As clsUserInfo
         ' Profiles are read from the slots USER0 to USER9, so at most ten users are loaded.
-        For i = 0 To 9
+        For i = 0 To FAMILY_MAX
             u = New clsUserInfo
 
             u.tag = "USER" & CStr(i)
@@ -344,7 +343,7 @@ NEXT_USER:
         ' Without a link, only the version text is written.
         If fm.Link Is Nothing = False Then
             '自動入力モードなのか手動入力モードなのかステータスバーに表示する
-            Select Case CType(fm.Link, clsLink).InputMode
+            Select Case fm.Link.InputMode
                 Case clsLink.InputModes.autoinput
                     ' For a blank destination, the mode is shown without a URL.
                     If InStr(fm.DestURL, "about:blank") > 0 Then
@@ -431,7 +430,6 @@ L0:
         Dim FileNameMain As String
         Dim FileNameExt As String
         Dim FileNameSeq As Short
-        Dim ret As String
         Dim posExt As Short
 
         On Error Resume Next
@@ -444,8 +442,7 @@ L0:
         If Err.Number = 53 Then
             'ファイルが存在しない
             Err.Clear()
-            ret = ".\icons\" & FileName
-            MakeLocalIconFileName = ret
+            MakeLocalIconFileName = ".\icons\" & FileName
             Exit Function
         End If
         ' Only error 53 counts as free. Any other FileLen error is cleared and the name is treated
@@ -467,8 +464,7 @@ L0:
             If Err.Number = 53 Then
                 'ファイルが存在しない
                 Err.Clear()
-                ret = ".\icons\" & FileNameMain & CStr(FileNameSeq) & FileNameExt
-                MakeLocalIconFileName = ret
+                MakeLocalIconFileName = ".\icons\" & FileNameMain & CStr(FileNameSeq) & FileNameExt
                 Exit Function
             End If
             Err.Clear()
