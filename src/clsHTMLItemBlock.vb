@@ -2223,7 +2223,7 @@ AddOne:
         Dim countmonth As Integer
         Dim countday As Integer
         Dim i, j, k As Integer  ' ブロック内のinputカウンタ
-        Dim foundXXXX As Boolean    ' 「年」の文字が見つかればTrue
+        Dim foundYear As Boolean    ' 「年」の文字が見つかればTrue
         Dim foundMonth As Boolean   ' 「月」の文字が見つかればTrue
         Dim foundDay As Boolean     ' 「日」の文字が見つかればTrue
         Dim age19xx As Boolean      ' YYYY(1954) を検出した場合TRUE
@@ -2239,7 +2239,7 @@ AddOne:
 
         foundMonth = False
         foundDay = False
-        foundXXXX = False
+        foundYear = False
         age19xx = False
         ageage = False
         foundAGE = False
@@ -2285,7 +2285,7 @@ AddOne:
 
                         ' Tags are assigned by the last date word seen before them: before 年 they
                         ' are year, after 年 month, after 月 day, after 日 age.
-                        If foundXXXX = False Then
+                        If foundYear = False Then
                             ' 生年月日の入力ボックスの「年」までみつかってない
 
                             ' 生年（西暦）をカウント
@@ -2309,7 +2309,7 @@ AddOne:
                                         curColl.Add("=BIRTHYEARCNT" & countyear & k)
                                     Next
                             End Select
-                        ElseIf foundXXXX And foundMonth = False Then
+                        ElseIf foundYear And foundMonth = False Then
 
                             ' 「年」まではみつかったけど「月」までみつかってない
 
@@ -2364,7 +2364,7 @@ AddOne:
                 ' affects only the first year entry added after it.
                 If InstrMulti(strBuf, "19", "１９") > 0 Then
                     If InstrMulti(strBuf, "例") <= 0 Then
-                        If foundXXXX = False Then
+                        If foundYear = False Then
                             age19xx = True
                         End If
                     End If
@@ -2373,9 +2373,9 @@ AddOne:
                 ' 年 counts only without 月 in the same text, 月 only without 年, and 日 only without
                 ' 月. A label like "1975年1月" therefore moves no state.
                 If InStr(strBuf, "年") > 0 And InStr(strBuf, "月") <= 0 Then
-                    foundXXXX = True
+                    foundYear = True
                     ' 生年月日入力ボックスの「年」までみつけた
-                ElseIf foundXXXX And InStr(strBuf, "月") > 0 And InStr(strBuf, "年") <= 0 Then
+                ElseIf foundYear And InStr(strBuf, "月") > 0 And InStr(strBuf, "年") <= 0 Then
                     foundMonth = True
                     ' 生年月日入力ボックスの「月」までみつけた
                 ElseIf foundMonth And InStr(strBuf, "日") > 0 And InStr(strBuf, "月") <= 0 Then
@@ -3302,7 +3302,7 @@ ErrDecideNameKana4:
         Dim difftext As String = ""
         Dim i As Integer
         Dim vstrtoken As String = ""
-        Dim IsYear, IsMonth, IsDay, IsEquzam As Boolean
+        Dim IsYear, IsMonth, IsDay, IsYearAfterTag As Boolean
         Dim vstrExList, vstrExAddress, vstr年度 ' 例の分析用変数
         Dim 初期値, 区切り As String
         Dim cnt1, cnt2, cnt3 As Long
@@ -3316,7 +3316,7 @@ ErrDecideNameKana4:
 
         ' 初期値を取得
         初期値 = ""
-        IsYear = False : IsMonth = False : IsDay = False : IsEquzam = False
+        IsYear = False : IsMonth = False : IsDay = False : IsYearAfterTag = False
 
         Dim exampleText, targetresult As String
 
@@ -3441,7 +3441,7 @@ ErrDecideNameKana4:
                 End If
                 ' タグの後に年があった
                 If keyword2 > 0 And Blockflag = True Then
-                    IsEquzam = True
+                    IsYearAfterTag = True
                 End If
             End If
 
@@ -3449,9 +3449,9 @@ ErrDecideNameKana4:
 
         ' "19" before any tag together with 年 after a tag gives BIRTHYEAR34. 年 after a tag alone
         ' gives BIRTHYEAR.
-        If IsYear AndAlso IsEquzam Then
+        If IsYear AndAlso IsYearAfterTag Then
             Return "BIRTHYEAR34"
-        ElseIf IsEquzam Then
+        ElseIf IsYearAfterTag Then
             Return "BIRTHYEAR"
         End If
         Return "BIRTHDATE"
