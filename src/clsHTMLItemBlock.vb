@@ -958,7 +958,7 @@ errFixed:
         '
         '-------------------------------------------------
         Dim vstrTarget As String = vstrText
-        Dim vlngExample, vlngTokyo, vlngYear, vintyear As Long
+        Dim vlngExample, vlng例, vlngYear, vlngArrow As Long
         Dim vlng括弧, vlng区切り前, vlng区切り後 As Long
         Dim vlng区切り, vlng区切り前数字, vlng区切り順 As Integer
         Dim vstrExample As String
@@ -982,16 +982,16 @@ errFixed:
             End If
         End If
 
-        vlngTokyo = InStr(vstrTarget, "例")
-        vintyear = InstrMulti(vstrTarget, "→", "->")
+        vlng例 = InStr(vstrTarget, "例")
+        vlngArrow = InstrMulti(vstrTarget, "→", "->")
         vlngYear = InStr(vstrTarget, "年")
         Dim vlngYear2 As Long = InStrRev(vstrTarget, "年")
 
         ' When the text has 例, an arrow and two different 年 positions, everything up to the arrow
         ' is dropped. Example: "例昭和50年→1975年" becomes "例 1975年". Substring takes a 0-based index,
         ' so passing the 1-based arrow position starts just after "→". For "->" it starts at ">".
-        If vlngTokyo > 0 AndAlso vintyear > 0 AndAlso vlngYear > 0 AndAlso vlngYear <> vlngYear2 Then
-            vstrTarget = "例 " & vstrTarget.Substring(vintyear)
+        If vlng例 > 0 AndAlso vlngArrow > 0 AndAlso vlngYear > 0 AndAlso vlngYear <> vlngYear2 Then
+            vstrTarget = "例 " & vstrTarget.Substring(vlngArrow)
         End If
 
         vlngExample = InStr(vstrTarget, "例")
@@ -2550,7 +2550,7 @@ ErrDecideBirthDate:
         Dim noPos As Long
         Dim allText As String
         Dim noHyphenLen As Integer
-        Dim strLength As Long
+        Dim arrowPos As Long
         Dim zipStr As String
 
         allText = ""
@@ -2580,11 +2580,11 @@ ErrDecideBirthDate:
         If allText = "" Then Return False
         ' 例がある場合は例から取ってくる
         If InStr(allText, "-") > 0 Then
-            strLength = InStr(allText, "→")
+            arrowPos = InStr(allText, "→")
             ' Example: "123-4567→1234567". The arrow is at 9, the length is 16 = 9 + 7, and the
             ' seven characters after it are numeric. An example with no "-" at all returns True.
-            If strLength > 0 AndAlso allText.Length = strLength + 7 Then
-                zipStr = Mid(allText, strLength + 1)
+            If arrowPos > 0 AndAlso allText.Length = arrowPos + 7 Then
+                zipStr = Mid(allText, arrowPos + 1)
                 HasNoHyphen = IsNumeric(zipStr)
             Else
                 Return False
