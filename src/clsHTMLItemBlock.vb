@@ -392,8 +392,8 @@ mlngGetInputTextInSelectable_Err:
         Dim separatorPos As Integer
         Dim targetToken As String
         Dim newBlock As clsHTMLItemBlock
-        Dim pos1 As Integer
-        Dim secondTagFound As Boolean
+        Dim tokenType As Integer
+        Dim separatorFound As Boolean
 
         ' Only a block with at least two types scoring by both name and keyword is split.
         If Not IsMultiple() Then Exit Function
@@ -433,34 +433,34 @@ mlngGetInputTextInSelectable_Err:
         '分割位置を検討、前方\n、<TR>、前方NG以降（前方末から検討）
 
         '改行の場所を探す（prev-nextの間）
-        secondTagFound = False
+        separatorFound = False
         separatorPos = posNext   '分割場所は見つからなければ次の入力フォーム
         ' Adjacent tags split right at the second tag. Otherwise the last $TR$ between them,
         ' searched backwards, splits just after itself.
         If posPrev + 1 = posNext Then
-            secondTagFound = True
+            separatorFound = True
         End If
-        If secondTagFound = False Then
+        If separatorFound = False Then
             ' $TR$　分割 （後方から検索）
             For i = posNext To posPrev Step -1
                 targetToken = colToken.Item(i)
                 If InStr(targetToken, "$TR$") > 0 Then
                     separatorPos = i + 1
-                    secondTagFound = True
+                    separatorFound = True
                     Exit For
                 End If
             Next
         End If
 
-        If secondTagFound = False Then
+        If separatorFound = False Then
             '前方、NGlist TEXT分割 （前方から検索）
             For i = posPrev + 1 To posNext - 1
                 ' With no $TR$, the split goes at the first token between the two tags whose own
                 ' type resolves to something other than the first tag's type. Failing that, it
                 ' goes at the second tag.
                 targetToken = colToken.Item(i)
-                pos1 = GetTagTextType(targetToken)
-                If pos1 <> -1 And pos1 <> prevTagType Then
+                tokenType = GetTagTextType(targetToken)
+                If tokenType <> -1 And tokenType <> prevTagType Then
                     separatorPos = i
                     Exit For
                 End If
