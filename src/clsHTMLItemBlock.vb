@@ -122,7 +122,7 @@ Friend Class clsHTMLItemBlock
         Dim i As Integer, targetPoint As Integer, fPrevPosIsTarget As Boolean
         Dim crPoint As Integer
         Dim prevCheckTag As String
-        Dim prevCheckType As String
+        Dim prevCheckSpecial As String
         Dim prevCheckName As String
         Dim targetName As String
         Dim targetType As String
@@ -132,7 +132,7 @@ Friend Class clsHTMLItemBlock
 
         'SPECIALも考慮に入れる
         prevCheckTag = "-----"
-        prevCheckType = ""
+        prevCheckSpecial = ""
         prevCheckName = ""
         targetType = ""
         targetName = ""
@@ -156,7 +156,7 @@ Friend Class clsHTMLItemBlock
                     If prevCheckTag = "-----" Then
                         prevCheckTag = targetType
                         prevCheckName = targetName
-                        prevCheckType = targetSpecial
+                        prevCheckSpecial = targetSpecial
                         targetPoint = i
                     Else
                         ' And binds tighter than Or. The split fires when the type attribute
@@ -165,7 +165,7 @@ Friend Class clsHTMLItemBlock
                         ' just before it.
                         If prevCheckTag <> targetType Or _
                            prevCheckName <> targetName And _
-                           targetSpecial = "" And prevCheckType = "" Then
+                           targetSpecial = "" And prevCheckSpecial = "" Then
                             ' If a $CR$ or $TR$ text comes after the first tag, the split falls
                             ' just after the last such break rather than at the differing tag.
                             ' Example: <radio a>, $CR$, text, <radio b> splits at 3, so the text
@@ -181,7 +181,7 @@ Friend Class clsHTMLItemBlock
                         ' and the current one has no special attribute.
                         If prevCheckTag <> targetType Or _
                            prevCheckName <> targetName And _
-                           targetSpecial = "" And prevCheckType = "pref" Then
+                           targetSpecial = "" And prevCheckSpecial = "pref" Then
                             If crPoint > targetPoint Then
                                 GetDifferentTypeTag = crPoint + 1
                             Else
@@ -1146,7 +1146,7 @@ errFixed:
         Dim targetTag As String = ""
         Dim agenda As String = ""
         Dim value As String = ""
-        Dim fSelectable, fIsTarget, fIsLabel As Boolean
+        Dim fSelectable, fIsTarget, fIsTag As Boolean
         Dim hLabel As HTMLLabel
         Dim hSelection As HTMLSelection
 
@@ -1186,7 +1186,7 @@ errFixed:
                 Dim tempTypes As New Collection
                 targetToken = .Item(i)
                 targetTokenx = targetToken
-                fIsTarget = False : fIsLabel = False
+                fIsTarget = False : fIsTag = False
                 ' A pure $CR$ token adds an empty type collection, which keeps the indexes
                 ' aligned.
                 If targetToken = "$CR$" Then
@@ -1213,7 +1213,7 @@ errFixed:
                             labeltext = hSelection.AllItemsText
                         End If
                     End If
-                    fIsLabel = True : targetTag = targetToken
+                    fIsTag = True : targetTag = targetToken
                 End If
 
                 If fIsTarget Then
@@ -1258,7 +1258,7 @@ errFixed:
                 End If
 
                 '   Check name from Tag
-                If fIsLabel Then
+                If fIsTag Then
                     ' fSelectable is overwritten with the status of this tag. Text tokens that
                     ' follow are filtered at the typeSelectable test by the last tag seen, not by
                     ' the block-wide value set before the loop.
