@@ -1263,7 +1263,7 @@ errFixed:
                     ' follow are filtered at the typeSelectable test by the last tag seen, not by
                     ' the block-wide value set before the loop.
                     fSelectable = IsSelectableTag(targetTag)
-                    selectType = CStr(GetTagValue(targetTag, "special"))
+                    selectType = GetTagValue(targetTag, "special")
                     Select Case selectType
                         Case ""
                         Case "pref"
@@ -1995,20 +1995,17 @@ AddOne:
     Public Function GetSpecialTagName(ByRef Value As String) As String
         Dim i As Integer
         Dim targetToken As String = ""
-        Dim ReturnName As String
         With colToken
             For i = 1 To .Count
                 targetToken = .Item(i)
                 If targetToken.StartsWith("<") Then
                     If Value = "" Then
                         If GetTagValue(targetToken, "special") <> "" Then
-                            ReturnName = GetTagValue(targetToken, "name")
-                            Return ReturnName
+                            Return GetTagValue(targetToken, "name")
                         End If
                     Else
                         If GetTagValue(targetToken, "special") = Value Then
-                            ReturnName = GetTagValue(targetToken, "name")
-                            Return ReturnName
+                            Return GetTagValue(targetToken, "name")
                         End If
                     End If
                 End If
@@ -2553,7 +2550,6 @@ ErrDecideBirthDate:
         Dim arrowPos As Long
         Dim zipStr As String
 
-        allText = ""
         allText = GetAllText()
         If IsNothing(HintBlock) = False Then
             allText &= " " & HintBlock.GetAllText
