@@ -267,13 +267,13 @@ Friend Class clsHTMLItemBlock
             vstrToken = vstrToken.Replace("$CR$", "")
             If vstrToken <> "" Then
                 If vstrToken.StartsWith("<") = False Then
-                    If CheckKeyword(1, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
-                    If CheckKeyword(2, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
-                    If CheckKeyword(13, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
-                    If CheckKeyword(14, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
-                    If CheckKeyword(24, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
-                    If CheckKeyword(15, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
-                    If CheckKeyword(9, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
+                    If CheckKeyword(typeFullName, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
+                    If CheckKeyword(typeNameKana, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
+                    If CheckKeyword(typeTel, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
+                    If CheckKeyword(typeFax, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
+                    If CheckKeyword(typeMobileTel, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
+                    If CheckKeyword(typeEmail, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
+                    If CheckKeyword(typeZip, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
 
                     If InStr(vstrToken, "例") > 0 Then
                         mlngGetInputTextInSelectable = i + 1
@@ -782,7 +782,7 @@ errFixed:
         ' type 15 keyword.
         If InstrMulti(exampleText, "@", "＠") > 0 Then
             '例にEMAILがある場合
-            keywordPosExample = CheckKeyword(15, buf)
+            keywordPosExample = CheckKeyword(typeEmail, buf)
             IsExample = (keywordPosExample <= 0)
             Exit Function
         End If
@@ -790,7 +790,7 @@ errFixed:
         ' After a type 13 keyword, a number example stays part of the field. Example:
         ' "03-1234-5678" has 12 characters, 10 once the hyphens go, so the difference of 2 marks
         ' it a phone number. A purely numeric example is treated the same way.
-        If CheckKeyword(13, buf) > 0 Then
+        If CheckKeyword(typeTel, buf) > 0 Then
             '例の前にTELに関するキーワードがあるとき、
             '例が電話番号ならば、exampleブロックにしない
             If exampleText.Length - exampleText.Replace("-", "").Length = 2 Then
@@ -874,10 +874,10 @@ errFixed:
             targetText = targetText.Replace("$CR$", "")
             If targetText = "" Then Return False
 
-            If CheckKeyword(1, targetText) > 0 Then Return True
-            If CheckKeyword(2, targetText) > 0 Then Return True
-            If CheckKeyword(9, targetText) > 0 Then Return True
-            If CheckKeyword(15, targetText) > 0 Then Return True
+            If CheckKeyword(typeFullName, targetText) > 0 Then Return True
+            If CheckKeyword(typeNameKana, targetText) > 0 Then Return True
+            If CheckKeyword(typeZip, targetText) > 0 Then Return True
+            If CheckKeyword(typeEmail, targetText) > 0 Then Return True
 
             Return False
 
@@ -1267,15 +1267,15 @@ errFixed:
                     Select Case selectType
                         Case ""
                         Case "pref"
-                            tempTypes.Add(CShort(10))
+                            tempTypes.Add(typePref)
                         Case "age"
-                            tempTypes.Add(CShort(7))
+                            tempTypes.Add(typeAge)
                         Case "monthtype"
-                            tempTypes.Add(CShort(5))
+                            tempTypes.Add(typeBirthMonth)
                         Case "daytype"
-                            tempTypes.Add(CShort(6))
+                            tempTypes.Add(typeBirthDay)
                         Case "mobileemail"
-                            tempTypes.Add(CShort(25))
+                            tempTypes.Add(typeMobileEmail)
                         Case "birthtype", "yeartype"
                             'SPECIALは使わない　08/08/07
                     End Select
@@ -1339,9 +1339,9 @@ errFixed:
 
         Dim fAdd As Boolean = False
         If key1_dbl Then
-            If resKeywordCheck(9) > 0 Or resKeywordCheck(10) > 0 Or resKeywordCheck(11) > 0 Or resKeywordCheck(12) > 0 Then
+            If resKeywordCheck(typeZip) > 0 Or resKeywordCheck(typePref) > 0 Or resKeywordCheck(typeCity) > 0 Or resKeywordCheck(typeApart) > 0 Then
                 fAdd = True
-            ElseIf resNameCheck(9) > 0 Or resNameCheck(10) > 0 Or resNameCheck(11) > 0 Or resNameCheck(12) > 0 Then
+            ElseIf resNameCheck(typeZip) > 0 Or resNameCheck(typePref) > 0 Or resNameCheck(typeCity) > 0 Or resNameCheck(typeApart) > 0 Then
                 fAdd = True
             End If
 
@@ -1401,8 +1401,8 @@ errFixed:
             ' a previous block scored 9.
             If IsNothing(vobjBlockPrev) = False Then
                 If InstrMulti(GetAllText, "-", "－") > 0 Then
-                    If vobjBlockPrev.resKeywordCheck(9) > 0 Then
-                        resKeywordCheck(9) = 1
+                    If vobjBlockPrev.resKeywordCheck(typeZip) > 0 Then
+                        resKeywordCheck(typeZip) = 1
                         Exit Sub
                     End If
                 End If
@@ -1410,8 +1410,8 @@ errFixed:
             ' Type 11 is inherited when the previous block scored 10 or 11 by keyword or name.
             ' Blocks that hold only selectable tags are excluded.
             If IsNothing(vobjBlockPrev) = False AndAlso HasOnlySelectableTags() = False Then
-                If vobjBlockPrev.resKeywordCheck(11) > 0 OrElse vobjBlockPrev.resKeywordCheck(10) > 0 OrElse vobjBlockPrev.resNameCheck(11) > 0 OrElse vobjBlockPrev.resNameCheck(10) > 0 Then
-                    resKeywordCheck(11) = 1
+                If vobjBlockPrev.resKeywordCheck(typeCity) > 0 OrElse vobjBlockPrev.resKeywordCheck(typePref) > 0 OrElse vobjBlockPrev.resNameCheck(typeCity) > 0 OrElse vobjBlockPrev.resNameCheck(typePref) > 0 Then
+                    resKeywordCheck(typeCity) = 1
                     Exit Sub
                 End If
             End If
@@ -1419,10 +1419,10 @@ errFixed:
             ' and 4, and birthtype sets type 3 alone.
             specialValue = GetSpecialValue()
             If specialValue = "yeartype" Then
-                resKeywordCheck(4) = 1
-                resKeywordCheck(3) = 1
+                resKeywordCheck(typeBirthYear) = 1
+                resKeywordCheck(typeBirthDate) = 1
             ElseIf specialValue = "birthtype" Then
-                resKeywordCheck(3) = 1
+                resKeywordCheck(typeBirthDate) = 1
             End If
         End If
 
@@ -1470,11 +1470,11 @@ errFixed:
         '携帯を自宅Tel
         agenda = agenda.ToLower
         ' Mentions of 自宅, 又は/または and 携帯 together lift the type 13 anti-keyword.
-        If resAntiKeywordCheck(13) > 0 Then
+        If resAntiKeywordCheck(typeTel) > 0 Then
             If InstrMulti(agenda, "自宅") > 0 Then
                 If InstrMulti(agenda, "または", "又は") > 0 Then
                     If InstrMulti(agenda, "携帯") > 0 Then
-                        resAntiKeywordCheck(13) = 0
+                        resAntiKeywordCheck(typeTel) = 0
                     End If
                 End If
             End If
@@ -1482,13 +1482,13 @@ errFixed:
 
         'NOT KEYWORD  PC / ｐｃ が含まれている場合
         'PCが見つからなかったことに＆　or　または　の中に　携帯があった場合
-        If resAntiKeywordCheck(15) > 0 Then
+        If resAntiKeywordCheck(typeEmail) > 0 Then
             ' agenda is lowercased only here, after the anti scores were taken, so this test also
             ' matches an upper-case PC.
             If InstrMulti(agenda, "pc,ｐｃ") > 0 Then
                 If InstrMulti(agenda, "または", "又は") > 0 Then
                     If InstrMulti(agenda, "携帯") > 0 Then
-                        resAntiKeywordCheck(15) = 0
+                        resAntiKeywordCheck(typeEmail) = 0
                     End If
                 End If
             End If
@@ -1559,17 +1559,17 @@ errFixed:
         Dim FDecided As Boolean = True
         ' Only a block with an e-mail score (type 15) by name or keyword may take in the next
         ' block.
-        If resNameCheck(15) = 0 AndAlso resKeywordCheck(15) = 0 Then Return False
+        If resNameCheck(typeEmail) = 0 AndAlso resKeywordCheck(typeEmail) = 0 Then Return False
 
         ' The next block is accepted only if it scores type 15 by keyword and no other type, with
         ' type 25 ignored. GetCheckKeyword returns 0 for anti-masked types, so masked hits do not
         ' block the join.
         For j = 1 To 28
             Select Case j
-                Case 15
+                Case typeEmail
                     dblkey = vobjNextBlock.GetCheckKeyword(j)
                     FDecided = FDecided And (dblkey > 0)
-                Case 25
+                Case typeMobileEmail
                 Case Else
                     dblkey = vobjNextBlock.GetCheckKeyword(j)
                     FDecided = FDecided And (dblkey = 0)
