@@ -122,7 +122,7 @@ Friend Class clsHTMLItemBlock
         Dim i As Integer, targetPoint As Integer, fPrevPosIsTarget As Boolean
         Dim crPoint As Integer
         Dim prevCheckTag As String
-        Dim prevCheckType As String
+        Dim prevCheckSpecial As String
         Dim prevCheckName As String
         Dim targetName As String
         Dim targetType As String
@@ -132,7 +132,7 @@ Friend Class clsHTMLItemBlock
 
         'SPECIALも考慮に入れる
         prevCheckTag = "-----"
-        prevCheckType = ""
+        prevCheckSpecial = ""
         prevCheckName = ""
         targetType = ""
         targetName = ""
@@ -156,7 +156,7 @@ Friend Class clsHTMLItemBlock
                     If prevCheckTag = "-----" Then
                         prevCheckTag = targetType
                         prevCheckName = targetName
-                        prevCheckType = targetSpecial
+                        prevCheckSpecial = targetSpecial
                         targetPoint = i
                     Else
                         ' And binds tighter than Or. The split fires when the type attribute
@@ -165,7 +165,7 @@ Friend Class clsHTMLItemBlock
                         ' just before it.
                         If prevCheckTag <> targetType Or _
                            prevCheckName <> targetName And _
-                           targetSpecial = "" And prevCheckType = "" Then
+                           targetSpecial = "" And prevCheckSpecial = "" Then
                             ' If a $CR$ or $TR$ text comes after the first tag, the split falls
                             ' just after the last such break rather than at the differing tag.
                             ' Example: <radio a>, $CR$, text, <radio b> splits at 3, so the text
@@ -181,7 +181,7 @@ Friend Class clsHTMLItemBlock
                         ' and the current one has no special attribute.
                         If prevCheckTag <> targetType Or _
                            prevCheckName <> targetName And _
-                           targetSpecial = "" And prevCheckType = "pref" Then
+                           targetSpecial = "" And prevCheckSpecial = "pref" Then
                             If crPoint > targetPoint Then
                                 GetDifferentTypeTag = crPoint + 1
                             Else
@@ -267,13 +267,13 @@ Friend Class clsHTMLItemBlock
             vstrToken = vstrToken.Replace("$CR$", "")
             If vstrToken <> "" Then
                 If vstrToken.StartsWith("<") = False Then
-                    If CheckKeyword(1, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
-                    If CheckKeyword(2, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
-                    If CheckKeyword(13, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
-                    If CheckKeyword(14, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
-                    If CheckKeyword(24, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
-                    If CheckKeyword(15, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
-                    If CheckKeyword(9, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
+                    If CheckKeyword(typeFullName, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
+                    If CheckKeyword(typeNameKana, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
+                    If CheckKeyword(typeTel, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
+                    If CheckKeyword(typeFax, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
+                    If CheckKeyword(typeMobileTel, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
+                    If CheckKeyword(typeEmail, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
+                    If CheckKeyword(typeZip, vstrToken) > 0 Then mlngGetInputTextInSelectable = i + 1 : Exit Function
 
                     If InStr(vstrToken, "例") > 0 Then
                         mlngGetInputTextInSelectable = i + 1
@@ -392,8 +392,8 @@ mlngGetInputTextInSelectable_Err:
         Dim separatorPos As Integer
         Dim targetToken As String
         Dim newBlock As clsHTMLItemBlock
-        Dim pos1 As Integer
-        Dim secondTagFound As Boolean
+        Dim tokenType As Integer
+        Dim separatorFound As Boolean
 
         ' Only a block with at least two types scoring by both name and keyword is split.
         If Not IsMultiple() Then Exit Function
@@ -433,34 +433,34 @@ mlngGetInputTextInSelectable_Err:
         '分割位置を検討、前方\n、<TR>、前方NG以降（前方末から検討）
 
         '改行の場所を探す（prev-nextの間）
-        secondTagFound = False
+        separatorFound = False
         separatorPos = posNext   '分割場所は見つからなければ次の入力フォーム
         ' Adjacent tags split right at the second tag. Otherwise the last $TR$ between them,
         ' searched backwards, splits just after itself.
         If posPrev + 1 = posNext Then
-            secondTagFound = True
+            separatorFound = True
         End If
-        If secondTagFound = False Then
+        If separatorFound = False Then
             ' $TR$　分割 （後方から検索）
             For i = posNext To posPrev Step -1
                 targetToken = colToken.Item(i)
                 If InStr(targetToken, "$TR$") > 0 Then
                     separatorPos = i + 1
-                    secondTagFound = True
+                    separatorFound = True
                     Exit For
                 End If
             Next
         End If
 
-        If secondTagFound = False Then
+        If separatorFound = False Then
             '前方、NGlist TEXT分割 （前方から検索）
             For i = posPrev + 1 To posNext - 1
                 ' With no $TR$, the split goes at the first token between the two tags whose own
                 ' type resolves to something other than the first tag's type. Failing that, it
                 ' goes at the second tag.
                 targetToken = colToken.Item(i)
-                pos1 = GetTagTextType(targetToken)
-                If pos1 <> -1 And pos1 <> prevTagType Then
+                tokenType = GetTagTextType(targetToken)
+                If tokenType <> -1 And tokenType <> prevTagType Then
                     separatorPos = i
                     Exit For
                 End If
@@ -782,7 +782,7 @@ errFixed:
         ' type 15 keyword.
         If InstrMulti(exampleText, "@", "＠") > 0 Then
             '例にEMAILがある場合
-            keywordPosExample = CheckKeyword(15, buf)
+            keywordPosExample = CheckKeyword(typeEmail, buf)
             IsExample = (keywordPosExample <= 0)
             Exit Function
         End If
@@ -790,7 +790,7 @@ errFixed:
         ' After a type 13 keyword, a number example stays part of the field. Example:
         ' "03-1234-5678" has 12 characters, 10 once the hyphens go, so the difference of 2 marks
         ' it a phone number. A purely numeric example is treated the same way.
-        If CheckKeyword(13, buf) > 0 Then
+        If CheckKeyword(typeTel, buf) > 0 Then
             '例の前にTELに関するキーワードがあるとき、
             '例が電話番号ならば、exampleブロックにしない
             If exampleText.Length - exampleText.Replace("-", "").Length = 2 Then
@@ -874,10 +874,10 @@ errFixed:
             targetText = targetText.Replace("$CR$", "")
             If targetText = "" Then Return False
 
-            If CheckKeyword(1, targetText) > 0 Then Return True
-            If CheckKeyword(2, targetText) > 0 Then Return True
-            If CheckKeyword(9, targetText) > 0 Then Return True
-            If CheckKeyword(15, targetText) > 0 Then Return True
+            If CheckKeyword(typeFullName, targetText) > 0 Then Return True
+            If CheckKeyword(typeNameKana, targetText) > 0 Then Return True
+            If CheckKeyword(typeZip, targetText) > 0 Then Return True
+            If CheckKeyword(typeEmail, targetText) > 0 Then Return True
 
             Return False
 
@@ -958,7 +958,7 @@ errFixed:
         '
         '-------------------------------------------------
         Dim vstrTarget As String = vstrText
-        Dim vlngExample, vlngTokyo, vlngYear, vintyear As Long
+        Dim vlngExample, vlng例, vlngYear, vlngArrow As Long
         Dim vlng括弧, vlng区切り前, vlng区切り後 As Long
         Dim vlng区切り, vlng区切り前数字, vlng区切り順 As Integer
         Dim vstrExample As String
@@ -982,16 +982,16 @@ errFixed:
             End If
         End If
 
-        vlngTokyo = InStr(vstrTarget, "例")
-        vintyear = InstrMulti(vstrTarget, "→", "->")
+        vlng例 = InStr(vstrTarget, "例")
+        vlngArrow = InstrMulti(vstrTarget, "→", "->")
         vlngYear = InStr(vstrTarget, "年")
         Dim vlngYear2 As Long = InStrRev(vstrTarget, "年")
 
         ' When the text has 例, an arrow and two different 年 positions, everything up to the arrow
         ' is dropped. Example: "例昭和50年→1975年" becomes "例 1975年". Substring takes a 0-based index,
         ' so passing the 1-based arrow position starts just after "→". For "->" it starts at ">".
-        If vlngTokyo > 0 AndAlso vintyear > 0 AndAlso vlngYear > 0 AndAlso vlngYear <> vlngYear2 Then
-            vstrTarget = "例 " & vstrTarget.Substring(vintyear)
+        If vlng例 > 0 AndAlso vlngArrow > 0 AndAlso vlngYear > 0 AndAlso vlngYear <> vlngYear2 Then
+            vstrTarget = "例 " & vstrTarget.Substring(vlngArrow)
         End If
 
         vlngExample = InStr(vstrTarget, "例")
@@ -1146,7 +1146,7 @@ errFixed:
         Dim targetTag As String = ""
         Dim agenda As String = ""
         Dim value As String = ""
-        Dim fSelectable, fIsTarget, fIsLabel As Boolean
+        Dim fSelectable, fIsTarget, fIsTag As Boolean
         Dim hLabel As HTMLLabel
         Dim hSelection As HTMLSelection
 
@@ -1186,7 +1186,7 @@ errFixed:
                 Dim tempTypes As New Collection
                 targetToken = .Item(i)
                 targetTokenx = targetToken
-                fIsTarget = False : fIsLabel = False
+                fIsTarget = False : fIsTag = False
                 ' A pure $CR$ token adds an empty type collection, which keeps the indexes
                 ' aligned.
                 If targetToken = "$CR$" Then
@@ -1213,7 +1213,7 @@ errFixed:
                             labeltext = hSelection.AllItemsText
                         End If
                     End If
-                    fIsLabel = True : targetTag = targetToken
+                    fIsTag = True : targetTag = targetToken
                 End If
 
                 If fIsTarget Then
@@ -1258,24 +1258,24 @@ errFixed:
                 End If
 
                 '   Check name from Tag
-                If fIsLabel Then
+                If fIsTag Then
                     ' fSelectable is overwritten with the status of this tag. Text tokens that
                     ' follow are filtered at the typeSelectable test by the last tag seen, not by
                     ' the block-wide value set before the loop.
                     fSelectable = IsSelectableTag(targetTag)
-                    selectType = CStr(GetTagValue(targetTag, "special"))
+                    selectType = GetTagValue(targetTag, "special")
                     Select Case selectType
                         Case ""
                         Case "pref"
-                            tempTypes.Add(CShort(10))
+                            tempTypes.Add(typePref)
                         Case "age"
-                            tempTypes.Add(CShort(7))
+                            tempTypes.Add(typeAge)
                         Case "monthtype"
-                            tempTypes.Add(CShort(5))
+                            tempTypes.Add(typeBirthMonth)
                         Case "daytype"
-                            tempTypes.Add(CShort(6))
+                            tempTypes.Add(typeBirthDay)
                         Case "mobileemail"
-                            tempTypes.Add(CShort(25))
+                            tempTypes.Add(typeMobileEmail)
                         Case "birthtype", "yeartype"
                             'SPECIALは使わない　08/08/07
                     End Select
@@ -1339,9 +1339,9 @@ errFixed:
 
         Dim fAdd As Boolean = False
         If key1_dbl Then
-            If resKeywordCheck(9) > 0 Or resKeywordCheck(10) > 0 Or resKeywordCheck(11) > 0 Or resKeywordCheck(12) > 0 Then
+            If resKeywordCheck(typeZip) > 0 Or resKeywordCheck(typePref) > 0 Or resKeywordCheck(typeCity) > 0 Or resKeywordCheck(typeApart) > 0 Then
                 fAdd = True
-            ElseIf resNameCheck(9) > 0 Or resNameCheck(10) > 0 Or resNameCheck(11) > 0 Or resNameCheck(12) > 0 Then
+            ElseIf resNameCheck(typeZip) > 0 Or resNameCheck(typePref) > 0 Or resNameCheck(typeCity) > 0 Or resNameCheck(typeApart) > 0 Then
                 fAdd = True
             End If
 
@@ -1401,8 +1401,8 @@ errFixed:
             ' a previous block scored 9.
             If IsNothing(vobjBlockPrev) = False Then
                 If InstrMulti(GetAllText, "-", "－") > 0 Then
-                    If vobjBlockPrev.resKeywordCheck(9) > 0 Then
-                        resKeywordCheck(9) = 1
+                    If vobjBlockPrev.resKeywordCheck(typeZip) > 0 Then
+                        resKeywordCheck(typeZip) = 1
                         Exit Sub
                     End If
                 End If
@@ -1410,8 +1410,8 @@ errFixed:
             ' Type 11 is inherited when the previous block scored 10 or 11 by keyword or name.
             ' Blocks that hold only selectable tags are excluded.
             If IsNothing(vobjBlockPrev) = False AndAlso HasOnlySelectableTags() = False Then
-                If vobjBlockPrev.resKeywordCheck(11) > 0 OrElse vobjBlockPrev.resKeywordCheck(10) > 0 OrElse vobjBlockPrev.resNameCheck(11) > 0 OrElse vobjBlockPrev.resNameCheck(10) > 0 Then
-                    resKeywordCheck(11) = 1
+                If vobjBlockPrev.resKeywordCheck(typeCity) > 0 OrElse vobjBlockPrev.resKeywordCheck(typePref) > 0 OrElse vobjBlockPrev.resNameCheck(typeCity) > 0 OrElse vobjBlockPrev.resNameCheck(typePref) > 0 Then
+                    resKeywordCheck(typeCity) = 1
                     Exit Sub
                 End If
             End If
@@ -1419,10 +1419,10 @@ errFixed:
             ' and 4, and birthtype sets type 3 alone.
             specialValue = GetSpecialValue()
             If specialValue = "yeartype" Then
-                resKeywordCheck(4) = 1
-                resKeywordCheck(3) = 1
+                resKeywordCheck(typeBirthYear) = 1
+                resKeywordCheck(typeBirthDate) = 1
             ElseIf specialValue = "birthtype" Then
-                resKeywordCheck(3) = 1
+                resKeywordCheck(typeBirthDate) = 1
             End If
         End If
 
@@ -1470,11 +1470,11 @@ errFixed:
         '携帯を自宅Tel
         agenda = agenda.ToLower
         ' Mentions of 自宅, 又は/または and 携帯 together lift the type 13 anti-keyword.
-        If resAntiKeywordCheck(13) > 0 Then
+        If resAntiKeywordCheck(typeTel) > 0 Then
             If InstrMulti(agenda, "自宅") > 0 Then
                 If InstrMulti(agenda, "または", "又は") > 0 Then
                     If InstrMulti(agenda, "携帯") > 0 Then
-                        resAntiKeywordCheck(13) = 0
+                        resAntiKeywordCheck(typeTel) = 0
                     End If
                 End If
             End If
@@ -1482,13 +1482,13 @@ errFixed:
 
         'NOT KEYWORD  PC / ｐｃ が含まれている場合
         'PCが見つからなかったことに＆　or　または　の中に　携帯があった場合
-        If resAntiKeywordCheck(15) > 0 Then
+        If resAntiKeywordCheck(typeEmail) > 0 Then
             ' agenda is lowercased only here, after the anti scores were taken, so this test also
             ' matches an upper-case PC.
             If InstrMulti(agenda, "pc,ｐｃ") > 0 Then
                 If InstrMulti(agenda, "または", "又は") > 0 Then
                     If InstrMulti(agenda, "携帯") > 0 Then
-                        resAntiKeywordCheck(15) = 0
+                        resAntiKeywordCheck(typeEmail) = 0
                     End If
                 End If
             End If
@@ -1559,17 +1559,17 @@ errFixed:
         Dim FDecided As Boolean = True
         ' Only a block with an e-mail score (type 15) by name or keyword may take in the next
         ' block.
-        If resNameCheck(15) = 0 AndAlso resKeywordCheck(15) = 0 Then Return False
+        If resNameCheck(typeEmail) = 0 AndAlso resKeywordCheck(typeEmail) = 0 Then Return False
 
         ' The next block is accepted only if it scores type 15 by keyword and no other type, with
         ' type 25 ignored. GetCheckKeyword returns 0 for anti-masked types, so masked hits do not
         ' block the join.
         For j = 1 To 28
             Select Case j
-                Case 15
+                Case typeEmail
                     dblkey = vobjNextBlock.GetCheckKeyword(j)
                     FDecided = FDecided And (dblkey > 0)
-                Case 25
+                Case typeMobileEmail
                 Case Else
                     dblkey = vobjNextBlock.GetCheckKeyword(j)
                     FDecided = FDecided And (dblkey = 0)
@@ -1995,20 +1995,17 @@ AddOne:
     Public Function GetSpecialTagName(ByRef Value As String) As String
         Dim i As Integer
         Dim targetToken As String = ""
-        Dim ReturnName As String
         With colToken
             For i = 1 To .Count
                 targetToken = .Item(i)
                 If targetToken.StartsWith("<") Then
                     If Value = "" Then
                         If GetTagValue(targetToken, "special") <> "" Then
-                            ReturnName = GetTagValue(targetToken, "name")
-                            Return ReturnName
+                            Return GetTagValue(targetToken, "name")
                         End If
                     Else
                         If GetTagValue(targetToken, "special") = Value Then
-                            ReturnName = GetTagValue(targetToken, "name")
-                            Return ReturnName
+                            Return GetTagValue(targetToken, "name")
                         End If
                     End If
                 End If
@@ -2223,7 +2220,7 @@ AddOne:
         Dim countmonth As Integer
         Dim countday As Integer
         Dim i, j, k As Integer  ' ブロック内のinputカウンタ
-        Dim foundXXXX As Boolean    ' 「年」の文字が見つかればTrue
+        Dim foundYear As Boolean    ' 「年」の文字が見つかればTrue
         Dim foundMonth As Boolean   ' 「月」の文字が見つかればTrue
         Dim foundDay As Boolean     ' 「日」の文字が見つかればTrue
         Dim age19xx As Boolean      ' YYYY(1954) を検出した場合TRUE
@@ -2239,7 +2236,7 @@ AddOne:
 
         foundMonth = False
         foundDay = False
-        foundXXXX = False
+        foundYear = False
         age19xx = False
         ageage = False
         foundAGE = False
@@ -2285,7 +2282,7 @@ AddOne:
 
                         ' Tags are assigned by the last date word seen before them: before 年 they
                         ' are year, after 年 month, after 月 day, after 日 age.
-                        If foundXXXX = False Then
+                        If foundYear = False Then
                             ' 生年月日の入力ボックスの「年」までみつかってない
 
                             ' 生年（西暦）をカウント
@@ -2309,7 +2306,7 @@ AddOne:
                                         curColl.Add("=BIRTHYEARCNT" & countyear & k)
                                     Next
                             End Select
-                        ElseIf foundXXXX And foundMonth = False Then
+                        ElseIf foundYear And foundMonth = False Then
 
                             ' 「年」まではみつかったけど「月」までみつかってない
 
@@ -2364,7 +2361,7 @@ AddOne:
                 ' affects only the first year entry added after it.
                 If InstrMulti(strBuf, "19", "１９") > 0 Then
                     If InstrMulti(strBuf, "例") <= 0 Then
-                        If foundXXXX = False Then
+                        If foundYear = False Then
                             age19xx = True
                         End If
                     End If
@@ -2373,9 +2370,9 @@ AddOne:
                 ' 年 counts only without 月 in the same text, 月 only without 年, and 日 only without
                 ' 月. A label like "1975年1月" therefore moves no state.
                 If InStr(strBuf, "年") > 0 And InStr(strBuf, "月") <= 0 Then
-                    foundXXXX = True
+                    foundYear = True
                     ' 生年月日入力ボックスの「年」までみつけた
-                ElseIf foundXXXX And InStr(strBuf, "月") > 0 And InStr(strBuf, "年") <= 0 Then
+                ElseIf foundYear And InStr(strBuf, "月") > 0 And InStr(strBuf, "年") <= 0 Then
                     foundMonth = True
                     ' 生年月日入力ボックスの「月」までみつけた
                 ElseIf foundMonth And InStr(strBuf, "日") > 0 And InStr(strBuf, "月") <= 0 Then
@@ -2550,10 +2547,9 @@ ErrDecideBirthDate:
         Dim noPos As Long
         Dim allText As String
         Dim noHyphenLen As Integer
-        Dim strLength As Long
+        Dim arrowPos As Long
         Dim zipStr As String
 
-        allText = ""
         allText = GetAllText()
         If IsNothing(HintBlock) = False Then
             allText &= " " & HintBlock.GetAllText
@@ -2580,11 +2576,11 @@ ErrDecideBirthDate:
         If allText = "" Then Return False
         ' 例がある場合は例から取ってくる
         If InStr(allText, "-") > 0 Then
-            strLength = InStr(allText, "→")
+            arrowPos = InStr(allText, "→")
             ' Example: "123-4567→1234567". The arrow is at 9, the length is 16 = 9 + 7, and the
             ' seven characters after it are numeric. An example with no "-" at all returns True.
-            If strLength > 0 AndAlso allText.Length = strLength + 7 Then
-                zipStr = Mid(allText, strLength + 1)
+            If arrowPos > 0 AndAlso allText.Length = arrowPos + 7 Then
+                zipStr = Mid(allText, arrowPos + 1)
                 HasNoHyphen = IsNumeric(zipStr)
             Else
                 Return False
@@ -3302,7 +3298,7 @@ ErrDecideNameKana4:
         Dim difftext As String = ""
         Dim i As Integer
         Dim vstrtoken As String = ""
-        Dim IsYear, IsMonth, IsDay, IsEquzam As Boolean
+        Dim IsYear, IsMonth, IsDay, IsYearAfterTag As Boolean
         Dim vstrExList, vstrExAddress, vstr年度 ' 例の分析用変数
         Dim 初期値, 区切り As String
         Dim cnt1, cnt2, cnt3 As Long
@@ -3316,7 +3312,7 @@ ErrDecideNameKana4:
 
         ' 初期値を取得
         初期値 = ""
-        IsYear = False : IsMonth = False : IsDay = False : IsEquzam = False
+        IsYear = False : IsMonth = False : IsDay = False : IsYearAfterTag = False
 
         Dim exampleText, targetresult As String
 
@@ -3441,7 +3437,7 @@ ErrDecideNameKana4:
                 End If
                 ' タグの後に年があった
                 If keyword2 > 0 And Blockflag = True Then
-                    IsEquzam = True
+                    IsYearAfterTag = True
                 End If
             End If
 
@@ -3449,9 +3445,9 @@ ErrDecideNameKana4:
 
         ' "19" before any tag together with 年 after a tag gives BIRTHYEAR34. 年 after a tag alone
         ' gives BIRTHYEAR.
-        If IsYear AndAlso IsEquzam Then
+        If IsYear AndAlso IsYearAfterTag Then
             Return "BIRTHYEAR34"
-        ElseIf IsEquzam Then
+        ElseIf IsYearAfterTag Then
             Return "BIRTHYEAR"
         End If
         Return "BIRTHDATE"
