@@ -107,7 +107,7 @@ Module Dic
   Public Const PREF_YAMAGUCHI_WORDS As String = "山口県,中国"
   Public Const PREF_KOUCHI_WORDS As String = "高知県,四国"
   Public Const PREF_TOKUSHIMA_WORDS As String = "徳島県,四国"
-  Public Const PREF_KAGA_WORDS As String = "香川県,四国"
+  Public Const PREF_KAGAWA_WORDS As String = "香川県,四国"
   Public Const PREF_EHIME_WORDS As String = "愛媛県,四国"
   Public Const PREF_FUKUOKA_WORDS As String = "福岡県,九州"
   Public Const PREF_SAGA_WORDS As String = "佐賀県,九州"
@@ -202,7 +202,7 @@ Module Dic
     msubAddToPrefectureDic(PREF_YAMAGUCHI_WORDS)
     msubAddToPrefectureDic(PREF_KOUCHI_WORDS)
     msubAddToPrefectureDic(PREF_TOKUSHIMA_WORDS)
-    msubAddToPrefectureDic(PREF_KAGA_WORDS)
+    msubAddToPrefectureDic(PREF_KAGAWA_WORDS)
     msubAddToPrefectureDic(PREF_EHIME_WORDS)
     msubAddToPrefectureDic(PREF_FUKUOKA_WORDS)
     msubAddToPrefectureDic(PREF_SAGA_WORDS)
