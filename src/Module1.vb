@@ -1243,7 +1243,7 @@ Done:
                     ' left to match.
                     Text = Text.Replace("携帯電話番号", "")
                     Text = Text.Replace("携帯電話", "")
-                    tyoseiteki = InstrMulti(Text, "電話,tel,ｔｅｌ", "市外局番", " 03-")
+                    tyoseiteki = InstrMulti(Text, Dic.TEL_WORDS_C, "市外局番", " 03-")
                     If tyoseiteki > 0 Then
                         'TEL１を要求する
                         nobasho = True
@@ -1254,7 +1254,7 @@ Done:
                 End If
                 If tyoseiteki > 0 Then
                     'メールは条件から除外
-                    tyoseiteki = InstrMulti(Text, "メールアドレス,メ－ルアドレス,メイルアドレス,ﾒｰﾙｱﾄﾞﾚｽ,ﾒ-ﾙｱﾄﾞﾚｽ,ﾒｲﾙｱﾄﾞﾚｽ,メール,メ－ル,メイル,ﾒｰﾙ,ﾒ-ﾙ,ﾒｲﾙ,メルアド,ﾒﾙｱﾄﾞ,ｍａｉｌ,ＭＡＩＬ,mail,e-mail,email")
+                    tyoseiteki = InstrMulti(Text, Dic.MAIL_WORDS_C)
                     If tyoseiteki Then
                         tyoseiteki = 0
                     Else
@@ -1264,7 +1264,7 @@ Done:
             Case typeMobileTel
                 Text = ReplaceMultiToNull(Text, "携帯ストラップ", "携帯ｽﾄﾗｯﾌﾟ")
 
-                tyoseiteki = InstrMulti(Text, "090(080)-xxxx-", "090-", "携帯電話,携帯,けーたい,ケータイ,ｹｰﾀｲ")
+                tyoseiteki = InstrMulti(Text, "090(080)-xxxx-", "090-", Dic.MOBILE_WORDS_C)
                 If tyoseiteki > 0 Then
                     'TEL１を要求する
                     nobasho = True
@@ -1273,8 +1273,8 @@ Done:
                 End If
                 If tyoseiteki > 0 Then
                     'メールは条件から除外
-                    tyoseiteki = InstrMulti(Text, "メールアドレス,メ－ルアドレス,メイルアドレス,ﾒｰﾙｱﾄﾞﾚｽ,ﾒ-ﾙｱﾄﾞﾚｽ,ﾒｲﾙｱﾄﾞﾚｽ,メール,メ－ル,メイル,ﾒｰﾙ,ﾒ-ﾙ,ﾒｲﾙ,メルアド,ﾒﾙｱﾄﾞ,ｍａｉｌ,ＭＡＩＬ,mail,e-mail,email", _
-                                                "アドレス,ｱﾄﾞﾚｽ,addr")
+                    tyoseiteki = InstrMulti(Text, Dic.MAIL_WORDS_C, _
+                                                Dic.ADDRESS_WORDS_C)
                     If tyoseiteki Then
                         tyoseiteki = 0
                     Else
@@ -1287,24 +1287,24 @@ Done:
                     tyoseiteki = tyoseiteki
                 End If
             Case typeEmail
-                Text = ReplaceMultiToNull(Text, "携帯電話番号", "本人確認", "国際メールサービス", "メールマガジン,メルマガ,ﾒｰﾙﾏｶﾞｼﾞﾝ,ﾒﾙﾏｶﾞ,mail magazine")
+                Text = ReplaceMultiToNull(Text, "携帯電話番号", "本人確認", "国際メールサービス", Dic.MAIL_MAGAZINE_WORDS_C)
                 Text = ReplaceMultiToNull(Text, Dic.MOBILE_MAIL_WORDS_C)
 
-                tyoseiteki = InstrMulti(Text, "メールアドレス,メ－ルアドレス,メイルアドレス,ﾒｰﾙｱﾄﾞﾚｽ,ﾒ-ﾙｱﾄﾞﾚｽ,ﾒｲﾙｱﾄﾞﾚｽ,メール,メ－ル,メイル,ﾒｰﾙ,ﾒ-ﾙ,ﾒｲﾙ,メルアド,ﾒﾙｱﾄﾞ,ｍａｉｌ,ＭＡＩＬ,mail,e-mail,email", "＠", "@")
+                tyoseiteki = InstrMulti(Text, Dic.MAIL_WORDS_C, "＠", "@")
 
                 If tyoseiteki > 0 Then
-                    If InstrMulti(Text, "アドレス,ｱﾄﾞﾚｽ,addr") > 0 Then
+                    If InstrMulti(Text, Dic.ADDRESS_WORDS_C) > 0 Then
                         blnTmp = True
                     Else
                         nobasho = True
                     End If
                 Else
-                    tyoseiteki = InstrMulti(Text, "連絡先", "連絡先,もう,確認,再度,再び,再入力")
+                    tyoseiteki = InstrMulti(Text, "連絡先", Dic.CONFIRM_WORDS_C)
 
                 End If
                 If tyoseiteki > 0 Then
                     'TEL１は条件から除外
-                    tyoseiteki = InstrMulti(Text, "電話,tel,ｔｅｌ")
+                    tyoseiteki = InstrMulti(Text, Dic.TEL_WORDS_C)
                     If tyoseiteki Then
                         tyoseiteki = 0
                     Else
@@ -1316,23 +1316,23 @@ Done:
                     tyoseiteki = tyoseiteki + 1
                 End If
             Case typeMobileEmail
-                Text = ReplaceMultiToNull(Text, "携帯ストラップ", "携帯ｽﾄﾗｯﾌﾟ", "携帯電話番号", "本人確認", "国際メールサービス", "メールマガジン,メルマガ,ﾒｰﾙﾏｶﾞｼﾞﾝ,ﾒﾙﾏｶﾞ,mail magazine")
+                Text = ReplaceMultiToNull(Text, "携帯ストラップ", "携帯ｽﾄﾗｯﾌﾟ", "携帯電話番号", "本人確認", "国際メールサービス", Dic.MAIL_MAGAZINE_WORDS_C)
 
-                tyoseiteki = InstrMulti(Text, "メールアドレス,メ－ルアドレス,メイルアドレス,ﾒｰﾙｱﾄﾞﾚｽ,ﾒ-ﾙｱﾄﾞﾚｽ,ﾒｲﾙｱﾄﾞﾚｽ,メール,メ－ル,メイル,ﾒｰﾙ,ﾒ-ﾙ,ﾒｲﾙ,メルアド,ﾒﾙｱﾄﾞ,ｍａｉｌ,ＭＡＩＬ,mail,e-mail,email", "＠", "@")
+                tyoseiteki = InstrMulti(Text, Dic.MAIL_WORDS_C, "＠", "@")
 
                 If tyoseiteki > 0 Then
-                    If InstrMulti(Text, "アドレス,ｱﾄﾞﾚｽ,addr") > 0 Then
+                    If InstrMulti(Text, Dic.ADDRESS_WORDS_C) > 0 Then
                         blnTmp = True
                     Else
                         nobasho = True
                     End If
                 Else
-                    tyoseiteki = InstrMulti(Text, "連絡先", "連絡先,もう,確認,再度,再び,再入力")
+                    tyoseiteki = InstrMulti(Text, "連絡先", Dic.CONFIRM_WORDS_C)
 
                 End If
                 If tyoseiteki > 0 Then
                     'TEL１は条件から除外
-                    tyoseiteki = InstrMulti(Text, "電話,tel,ｔｅｌ")
+                    tyoseiteki = InstrMulti(Text, Dic.TEL_WORDS_C)
                     If tyoseiteki Then
                         tyoseiteki = 0
                     Else
@@ -1341,7 +1341,7 @@ Done:
                 End If
                 '携帯電話の場合は加点する
                 If tyoseiteki = 0 AndAlso _
-                   InstrMulti(Text, "携帯電話,携帯,けーたい,ケータイ,ｹｰﾀｲ", "docomo.ne.jp") > 0 Then
+                   InstrMulti(Text, Dic.MOBILE_WORDS_C, "docomo.ne.jp") > 0 Then
                     tyoseiteki = 1
                 End If
 
@@ -1502,14 +1502,14 @@ Done:
                 ' 都道府県 check and a 市 hit both push the total above 0.
                 tyoseiteki = tyoseiteki + InstrMulti(Text, "住所ふりがな", "住所フリガナ", "市郡区", "市", "区", "町", "番地", "配送先", "備考")
             Case typeZip, typeCity, typeApart
-                tyoseiteki = InstrMulti(Text, "住所ふりがな", "住所フリガナ", "電話,tel,ｔｅｌ", _
-                                              "メールアドレス,メ－ルアドレス,メイルアドレス,ﾒｰﾙｱﾄﾞﾚｽ,ﾒ-ﾙｱﾄﾞﾚｽ,ﾒｲﾙｱﾄﾞﾚｽ,メール,メ－ル,メイル,ﾒｰﾙ,ﾒ-ﾙ,ﾒｲﾙ,メルアド,ﾒﾙｱﾄﾞ,ｍａｉｌ,ＭＡＩＬ,mail,e-mail,email", _
-                                              "ページ,ペ－ジ,ﾍﾟｰｼﾞ,ﾍﾟ-ｼﾞ", _
+                tyoseiteki = InstrMulti(Text, "住所ふりがな", "住所フリガナ", Dic.TEL_WORDS_C, _
+                                              Dic.MAIL_WORDS_C, _
+                                              Dic.PAGE_WORDS_C, _
                                               "勤め", "勤務", "市外局", _
                                               "旅行", "行きたい", "住みたい", "サイト", "見積", "都道府県のみ", "都道府県だけ", "都道府県名のみ", "都道府県名だけ", "配送先", "家族", "備考")
 
             Case typeAddressKana
-                tyoseiteki = InstrMulti(Text, "電話,tel,ｔｅｌ", "メールアドレス,メ－ルアドレス,メイルアドレス,ﾒｰﾙｱﾄﾞﾚｽ,ﾒ-ﾙｱﾄﾞﾚｽ,ﾒｲﾙｱﾄﾞﾚｽ,メール,メ－ル,メイル,ﾒｰﾙ,ﾒ-ﾙ,ﾒｲﾙ,メルアド,ﾒﾙｱﾄﾞ,ｍａｉｌ,ＭＡＩＬ,mail,e-mail,email", "ページ,ペ－ジ,ﾍﾟｰｼﾞ,ﾍﾟ-ｼﾞ", _
+                tyoseiteki = InstrMulti(Text, Dic.TEL_WORDS_C, Dic.MAIL_WORDS_C, Dic.PAGE_WORDS_C, _
                                                "勤め", "勤務", "市外局", _
                                                "旅行", "行きたい", "住みたい", "サイト", "見積", "都道府県のみ", "都道府県だけ", "都道府県名のみ", "都道府県名だけ", "配送先", "家族", "備考" _
                         )
@@ -1531,16 +1531,16 @@ Done:
                 tyoseiteki = InstrMulti(Text, "年月日", "生年", "西暦", "昭和", "子", "車", "月", "結婚記念日")
             Case typeTel
                 Text = ReplaceMultiToNull(Text, Dic.MOBILE_OK_WORDS_C)
-                tyoseiteki = InstrMulti(Text, "メールアドレス,メ－ルアドレス,メイルアドレス,ﾒｰﾙｱﾄﾞﾚｽ,ﾒ-ﾙｱﾄﾞﾚｽ,ﾒｲﾙｱﾄﾞﾚｽ,メール,メ－ル,メイル,ﾒｰﾙ,ﾒ-ﾙ,ﾒｲﾙ,メルアド,ﾒﾙｱﾄﾞ,ｍａｉｌ,ＭＡＩＬ,mail,e-mail,email", "勤務", "携帯電話は不可", "携帯電話番号", "配送先", "携帯電話,携帯,けーたい,ケータイ,ｹｰﾀｲ")
+                tyoseiteki = InstrMulti(Text, Dic.MAIL_WORDS_C, "勤務", "携帯電話は不可", "携帯電話番号", "配送先", Dic.MOBILE_WORDS_C)
                 If InStr(Text, "自宅電話") > 0 Then
-                    If InstrMulti(Text, "または", "又は", "でもok", "でもよい") > 0 AndAlso InstrMulti(Text, "携帯電話,携帯,けーたい,ケータイ,ｹｰﾀｲ") > 0 Then
+                    If InstrMulti(Text, "または", "又は", "でもok", "でもよい") > 0 AndAlso InstrMulti(Text, Dic.MOBILE_WORDS_C) > 0 Then
                         tyoseiteki = 0
                     End If
                 End If
             Case typeMobileTel
-                tyoseiteki = InstrMulti(Text, "メールアドレス,メ－ルアドレス,メイルアドレス,ﾒｰﾙｱﾄﾞﾚｽ,ﾒ-ﾙｱﾄﾞﾚｽ,ﾒｲﾙｱﾄﾞﾚｽ,メール,メ－ル,メイル,ﾒｰﾙ,ﾒ-ﾙ,ﾒｲﾙ,メルアド,ﾒﾙｱﾄﾞ,ｍａｉｌ,ＭＡＩＬ,mail,e-mail,email", "勤務", "配送先", "自宅電話", "市外局番", " 03-")
+                tyoseiteki = InstrMulti(Text, Dic.MAIL_WORDS_C, "勤務", "配送先", "自宅電話", "市外局番", " 03-")
             Case typeEmail
-                tyoseiteki = InstrMulti(Text, "携帯電話,携帯,けーたい,ケータイ,ｹｰﾀｲ")
+                tyoseiteki = InstrMulti(Text, Dic.MOBILE_WORDS_C)
                 If tyoseiteki > 0 Then
                     If InstrMulti(Text, "制約", "制限") > 0 Then
                         If InstrMulti(Text, "理解") > 0 Then
@@ -1551,7 +1551,7 @@ Done:
 
                 If tyoseiteki > 0 Then
                     '携帯電話合わせかどうか調べる
-                    If InstrMulti(Text, "pc,ｐｃ") > 0 Then
+                    If InstrMulti(Text, Dic.PC_WORDS_C) > 0 Then
                         If InstrMulti(Text, "または", "又は") > 0 Then
                             Return 0
                         End If
@@ -1567,19 +1567,19 @@ Done:
                     End If
 
                 Else
-                    tyoseiteki = InstrMulti(Text, "電話,tel,ｔｅｌ", "暗証番号,パスワード,ﾊﾟｽﾜｰﾄﾞ", "勤務", "magazine id", "magazineid", "プリメール")
+                    tyoseiteki = InstrMulti(Text, Dic.TEL_WORDS_C, Dic.PASSWD_WORDS_C, "勤務", "magazine id", "magazineid", "プリメール")
                 End If
 
             Case typeMobileEmail
-                If InstrMulti(Text, "携帯電話,携帯,けーたい,ケータイ,ｹｰﾀｲ") > 0 Then
+                If InstrMulti(Text, Dic.MOBILE_WORDS_C) > 0 Then
                     Text = Text.Replace("出来", "でき")
                     tyoseiteki = InstrMulti(Text, "不可", "できません", "できない", "遠慮", "だめ", "対応していません", "たいおうしていない", "おりません", "入力しない", "記入しない", _
                                                   "ご利用になれません", "いただけません", "されない", "されません", "携帯電話以外")
                 Else
-                    tyoseiteki = InstrMulti(Text, "電話,tel,ｔｅｌ")
+                    tyoseiteki = InstrMulti(Text, Dic.TEL_WORDS_C)
                 End If
                 tyoseiteki = tyoseiteki + InstrMulti(Text, _
-                                                      "pc,ｐｃ", "暗証番号,パスワード,ﾊﾟｽﾜｰﾄﾞ", "勤務", "magazine id", "magazineid", "プリメール")
+                                                      Dic.PC_WORDS_C, Dic.PASSWD_WORDS_C, "勤務", "magazine id", "magazineid", "プリメール")
             Case typeMarriage
                 tyoseiteki = InstrMulti(Text, "結婚記念日", "結婚年月日")
 
@@ -1707,7 +1707,7 @@ Done:
                    Text = "住所2配送先" Then
                     Return (0)
                 End If
-                tyoseiteki = InstrMulti(Text, "住所", "市郡区", "市区", "住まい", "juusho,juusyo,jusho,jusyo,jyusyo,jyusho,jyuusyo,jyuusho", "city", "where")
+                tyoseiteki = InstrMulti(Text, "住所", "市郡区", "市区", "住まい", Dic.JUUSHO_NAME_WORDS_C, "city", "where")
                 If tyoseiteki = 0 Then
                     tyoseiteki = InstrMulti(Text, "address", "add", "adr")
 
@@ -1737,7 +1737,7 @@ Done:
                    Text = "住所2配送先" Then
                     Return (0)
                 End If
-                tyoseiteki = InstrMulti(Text, "住所", "市郡区", "市区", "住まい", "juusho,juusyo,jusho,jusyo,jyusyo,jyusho,jyuusyo,jyuusho", "city", "where")
+                tyoseiteki = InstrMulti(Text, "住所", "市郡区", "市区", "住まい", Dic.JUUSHO_NAME_WORDS_C, "city", "where")
                 If tyoseiteki = 0 Then
                     tyoseiteki = InstrMulti(Text, "address", "add", "adr")
                     If tyoseiteki Then
@@ -1755,14 +1755,14 @@ Done:
             Case typeTel
                 tyoseiteki = InstrMulti(Text, "電話", "連絡先", "tel", "phone", "ｔｅｌ")
             Case typeMobileTel
-                tyoseiteki = InstrMulti(Text, "携帯電話,携帯,けーたい,ケータイ,ｹｰﾀｲ", "keitai", "連絡先", "tel", "phone", "ｔｅｌ")
+                tyoseiteki = InstrMulti(Text, Dic.MOBILE_WORDS_C, "keitai", "連絡先", "tel", "phone", "ｔｅｌ")
             Case typeFax
                 tyoseiteki = InstrMulti(Text, "fax", "ｆａｘ")
             Case typeEmail
-                tyoseiteki = InstrMulti(Text, "メールアドレス,メ－ルアドレス,メイルアドレス,ﾒｰﾙｱﾄﾞﾚｽ,ﾒ-ﾙｱﾄﾞﾚｽ,ﾒｲﾙｱﾄﾞﾚｽ,メール,メ－ル,メイル,ﾒｰﾙ,ﾒ-ﾙ,ﾒｲﾙ,メルアド,ﾒﾙｱﾄﾞ,ｍａｉｌ,ＭＡＩＬ,mail,e-mail,email", "confirm")
+                tyoseiteki = InstrMulti(Text, Dic.MAIL_WORDS_C, "confirm")
             Case typeMobileEmail
                 tyoseiteki = InstrMulti(Text, _
-                                             "携帯電話,携帯,けーたい,ケータイ,ｹｰﾀｲ", "keitai", "メールアドレス,メ－ルアドレス,メイルアドレス,ﾒｰﾙｱﾄﾞﾚｽ,ﾒ-ﾙｱﾄﾞﾚｽ,ﾒｲﾙｱﾄﾞﾚｽ,メール,メ－ル,メイル,ﾒｰﾙ,ﾒ-ﾙ,ﾒｲﾙ,メルアド,ﾒﾙｱﾄﾞ,ｍａｉｌ,ＭＡＩＬ,mail,e-mail,email", "confirm")
+                                             Dic.MOBILE_WORDS_C, "keitai", Dic.MAIL_WORDS_C, "confirm")
             Case typeHandleName
                 tyoseiteki = InstrMulti(Text, "handle", "nick", "ハンドル", "ニックネーム", "ペンネーム", _
                                                 "penname")
