@@ -60,7 +60,6 @@ Friend Class FillingTag
   ''' </summary>
   Default Friend ReadOnly Property RHSValue(ByVal vobjUser As clsUserInfo) As String
     Get
-      RHSValue = ""
       RHSValue = vobjUser.GetUserInfo(RHS)
       Select Case RHS
         Case "PREF"

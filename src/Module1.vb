@@ -907,8 +907,7 @@ Done:
 
 #Region "WriteProfiletr: プロファイル書き込み関数"
     Public Sub WriteProfileStr(ByRef profilename As String, ByRef a As String, ByRef key As String, ByRef val_Renamed As String, ByRef defval As String)
-        Dim x As Object
-        x = winapi.WritePrivateProfileString(a, key, val_Renamed, profilename)
+        winapi.WritePrivateProfileString(a, key, val_Renamed, profilename)
     End Sub
 #End Region
 
@@ -953,7 +952,6 @@ Done:
     ''' </summary>
     Public Function GetTagName(ByVal vstrTag As String) As String
         Dim strTagName As String
-        strTagName = ""
         strTagName = GetTagValue(vstrTag, "orgnm")
         If strTagName = "" Then
             strTagName = GetTagValue(vstrTag, "name")
@@ -1605,7 +1603,6 @@ Done:
         If IsNothing(Text) Then
             Return (0)
         End If
-        Text = Text.ToString
         Text = StrConv(Text, VbStrConv.Lowercase)
         Text = RemoveSpaces(Text)
         If Text = "" Then
@@ -2415,9 +2412,7 @@ ERROR_HANDLER:
     End Function
 
     Public Function GetCommandLineInputMode() As clsLink.InputModes
-        Dim inpmode As clsLink.InputModes
-        inpmode = clsLink.InputModes.autoinput
-        GetCommandLineInputMode = inpmode
+        GetCommandLineInputMode = clsLink.InputModes.autoinput
     End Function
 #End Region
 
@@ -2467,9 +2462,7 @@ ErrHandle:
     ''' program-settings registry area.
     ''' </summary>
     Public Function GetRegData(ByVal strKey As String, Optional ByVal strDefault As String = "") As String
-        Dim strValue As String
-        strValue = GetSetting(cnstApp, cnstSection, strKey, strDefault)
-        GetRegData = strValue
+        GetRegData = GetSetting(cnstApp, cnstSection, strKey, strDefault)
     End Function
 
     Public Sub SetRegData(ByVal strKey As String, ByVal strValue As String)
