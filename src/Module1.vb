@@ -653,7 +653,7 @@ Done:
         '結果が０しかない場合は０を返す
         Dim x As Long
         Dim key As String
-        Dim lngLen As Long
+        Dim lngPos As Long
 
         ' Keys are tried in argument order, and the 1-based position of the first key that matches
         ' is returned. This is not the earliest match in the text. InstrMulti("電話 mail", "mail",
@@ -666,15 +666,15 @@ Done:
                 Dim z As Integer
                 atarr = key.Split(",")
                 For z = LBound(atarr) To UBound(atarr)
-                    lngLen = InStr(target, atarr(z))
-                    If lngLen > 0 Then
-                        Return lngLen
+                    lngPos = InStr(target, atarr(z))
+                    If lngPos > 0 Then
+                        Return lngPos
                     End If
                 Next z
             Else
-                lngLen = InStr(target, key)
-                If lngLen > 0 Then
-                    Return lngLen
+                lngPos = InStr(target, key)
+                If lngPos > 0 Then
+                    Return lngPos
                 End If
             End If
         Next
@@ -2340,9 +2340,9 @@ ERROR_HANDLER:
     ''' reject. "生年月" gives False because 年 is double-byte.
     ''' </summary>
     Private Function mblnCheckMonthDay(ByVal txt As String, ByVal vstrTarget As String) As Boolean
-        Dim intCharCount As Integer
+        Dim intPos As Integer
         Dim strHie As String = ""
-        Dim intpos1 As Integer
+        Dim intByteCount As Integer
         Dim strZenHan As String
         Dim strBefore As String = ""
         Dim strAfter As String = ""
@@ -2362,17 +2362,17 @@ ERROR_HANDLER:
         If txt = "" Then
             Return (False)
         End If
-        intCharCount = InStr(txt, vstrTarget)
+        intPos = InStr(txt, vstrTarget)
 
-        If intCharCount = 0 Then
+        If intPos = 0 Then
             mblnCheckMonthDay = False
             Exit Function
         End If
         ' The preceding character is checked only when the target is at position 3 or later, so
         ' "1月" still returns True.
-        If intCharCount > 2 Then
+        If intPos > 2 Then
             '直前が数字または全角文字ならNGとする
-            strBefore = Mid(txt, intCharCount - 1, 1)
+            strBefore = Mid(txt, intPos - 1, 1)
 
             strZenHan = StrConv(strBefore, VbStrConv.Narrow)
             If IsNumeric(strZenHan) Then
@@ -2380,19 +2380,19 @@ ERROR_HANDLER:
                 Exit Function
             End If
 
-            intpos1 = System.Text.Encoding.GetEncoding("shift-jis").GetByteCount(strBefore)
-            If intpos1 = 2 Then
+            intByteCount = System.Text.Encoding.GetEncoding("shift-jis").GetByteCount(strBefore)
+            If intByteCount = 2 Then
                 mblnCheckMonthDay = False
                 Exit Function
             End If
         End If
         '日、月のあとが全角文字ならNGとする
-        If intCharCount = Len(txt) Then
+        If intPos = Len(txt) Then
             Return (True)
         Else
-            strAfter = Mid(txt, intCharCount + 1, 1)
-            intpos1 = System.Text.Encoding.GetEncoding("shift-jis").GetByteCount(strAfter)
-            If intpos1 = 2 Then
+            strAfter = Mid(txt, intPos + 1, 1)
+            intByteCount = System.Text.Encoding.GetEncoding("shift-jis").GetByteCount(strAfter)
+            If intByteCount = 2 Then
                 mblnCheckMonthDay = False
                 Exit Function
             End If
