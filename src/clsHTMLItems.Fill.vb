@@ -288,7 +288,7 @@ NextFields:
         Next i
     End Sub
 
-    Private Sub FillElementCollection(ByRef doc As Object, ByRef lhs As Object, ByRef rhs As String) '関数名と中身が不一致
+    Private Sub WalkElementCollection(ByRef doc As Object, ByRef lhs As Object, ByRef rhs As String)
         Dim obj As Object
         Dim objElmt As Object
         Dim i As Integer
