@@ -384,10 +384,10 @@ Partial Friend Class clsHTMLItems
         Dim blnSolveConflict As Boolean = False
         Dim objBlockCheck1 As clsHTMLItemBlock
         Dim objBlockCheck2 As clsHTMLItemBlock
-        Dim objBlockCheckUnion As clsHTMLItemBlock
+        Dim objBlockCheckCommon As clsHTMLItemBlock
         Dim colHigh As Collection
         Dim colLow As Collection
-        Dim colUnion As Collection
+        Dim colCommon As Collection
 
         Dim strFirst As String
         Dim strSecond As String
@@ -405,9 +405,9 @@ Partial Friend Class clsHTMLItems
             If colLow Is Nothing Then Return True
             If colLow.Count = 0 Then Return True
 
-            colUnion = gcolGetIntersectCollection(colHigh, colLow)
-            If colUnion Is Nothing Then Return True
-            If colUnion.Count = 0 Then Return True
+            colCommon = gcolGetIntersectCollection(colHigh, colLow)
+            If colCommon Is Nothing Then Return True
+            If colCommon.Count = 0 Then Return True
 
 
             ' Entries are keys into Blocks, and Remove(1) drops the first key.
@@ -417,7 +417,7 @@ Partial Friend Class clsHTMLItems
                 colLow.Remove(1)
                 blnSolveConflict = True
 
-            ElseIf colHigh.Count = 2 AndAlso colLow.Count = 2 AndAlso colUnion.Count = 2 Then
+            ElseIf colHigh.Count = 2 AndAlso colLow.Count = 2 AndAlso colCommon.Count = 2 Then
                 '2個期待されているが、2個とも低い期待の中。
                 'つまり、毎回同じならそっちを優先する。
                 'そうでなければ除外する
@@ -448,16 +448,16 @@ Partial Friend Class clsHTMLItems
                     blnSolveConflict = True
                 End If
 
-            ElseIf colHigh.Count = 2 AndAlso colLow.Count = 1 AndAlso colUnion.Count = 1 Then
+            ElseIf colHigh.Count = 2 AndAlso colLow.Count = 1 AndAlso colCommon.Count = 1 Then
                 '同じものが来た場合
-                objBlockCheckUnion = Me.Blocks.Item(colUnion.Item(1))
+                objBlockCheckCommon = Me.Blocks.Item(colCommon.Item(1))
                 objBlockCheck1 = Me.Blocks.Item(colHigh.Item(1))
                 objBlockCheck2 = Me.Blocks.Item(colHigh.Item(2))
                 blnFirst = objBlockCheck1.EmailConfirm And objBlockCheck2.EmailConfirm
                 ' A shared block marked EmailConfirm, where the high pair is not both confirm
                 ' fields, is taken from the low type, which loses its only block. Otherwise the
                 ' high type gives up the shared block.
-                If vblnConfirm AndAlso objBlockCheckUnion.EmailConfirm AndAlso Not blnFirst Then
+                If vblnConfirm AndAlso objBlockCheckCommon.EmailConfirm AndAlso Not blnFirst Then
                     colLow.Remove(1)
                     blnSolveConflict = True
                 ElseIf colHigh.Item(1) = colLow.Item(1) Then
@@ -468,15 +468,15 @@ Partial Friend Class clsHTMLItems
                     blnSolveConflict = True
                 End If
 
-            ElseIf colHigh.Count = 1 AndAlso colLow.Count = 2 AndAlso colUnion.Count = 1 Then
-                objBlockCheckUnion = Me.Blocks.Item(colUnion.Item(1))
+            ElseIf colHigh.Count = 1 AndAlso colLow.Count = 2 AndAlso colCommon.Count = 1 Then
+                objBlockCheckCommon = Me.Blocks.Item(colCommon.Item(1))
                 objBlockCheck1 = Me.Blocks.Item(colLow.Item(1))
                 objBlockCheck2 = Me.Blocks.Item(colLow.Item(2))
                 blnFirst = objBlockCheck1.EmailConfirm And objBlockCheck2.EmailConfirm
 
                 ' Mirror of the case above: here the high type loses its only block, or else the
                 ' low type gives up the shared one.
-                If vblnConfirm AndAlso objBlockCheckUnion.EmailConfirm AndAlso Not blnFirst Then
+                If vblnConfirm AndAlso objBlockCheckCommon.EmailConfirm AndAlso Not blnFirst Then
                     colHigh.Remove(1)
                     blnSolveConflict = True
                 ElseIf colHigh.Item(1) = colLow.Item(1) Then
