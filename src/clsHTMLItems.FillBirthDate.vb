@@ -77,15 +77,12 @@ Partial Friend Class clsHTMLItems
 		Dim strTagName As String
 		Dim strType As String
 		
-		Dim strTarg As Object
-		
 		strType = ""
 		strTagName = ""
 		
 		On Error Resume Next
 		
-		strTarg = lhs
-		objTarget = GetDocItem(doc, strTarg)
+		objTarget = GetDocItem(doc, lhs)
 		
 		strTagName = objTarget.tagName
 		If strTagName = "INPUT" Or strTagName = "TEXTAREA" Then
@@ -119,7 +116,6 @@ Partial Friend Class clsHTMLItems
 		Dim strTagName As String
 		Dim strType As String
 		
-		Dim strTarg As Object
 		Dim strVal As String
 		
 		Dim intLen As Integer
@@ -130,8 +126,7 @@ Partial Friend Class clsHTMLItems
 		
 		On Error Resume Next
 		
-		strTarg = lhs
-		objTarget = GetDocItem(doc, strTarg)
+		objTarget = GetDocItem(doc, lhs)
 		
 		' The era year is taken when vblnJapan is set or an era type was chosen before, as the Select
 		' branch below is chosen by boolYearJapan.
@@ -199,14 +194,13 @@ Partial Friend Class clsHTMLItems
 	'------------------------------------------------------------------------------
 	Private Sub FillBirthYearCount(ByRef doc As Object, ByRef lhs As Object, ByRef rhs As String)
 		
-		Dim Count111 As Integer
-		Dim Count112 As Integer
+		Dim CountYearFields As Integer
+		Dim YearFieldNo As Integer
 		
 		Dim objTarget As Object
 		Dim strTagName As String
 		Dim strType As String
 		
-		Dim strTarg As Object
 		Dim strVal As String
 		
 		Dim intLen As Integer
@@ -217,8 +211,7 @@ Partial Friend Class clsHTMLItems
 		
 		On Error Resume Next
 		
-		strTarg = lhs
-		objTarget = GetDocItem(doc, strTarg)
+		objTarget = GetDocItem(doc, lhs)
 		
 		' boolYearJapan is set only by FillBirthYearType and is never reset here, so the era-type
 		' field must be filled before the year fields.
@@ -244,15 +237,15 @@ Partial Friend Class clsHTMLItems
 			' 生年月日セレクトの場合
 			If rhs = "BIRTHYEARCNT" Then
 				' BIRTHYEARCNT is 12 characters, so a key such as BIRTHYEARCNT21 (length 14) gives
-				' Count111 = 2 from position 13 and Count112 = 1 from the last character. A key of
-				' any other shape leaves Count111 at 0, and no option is selected.
-				Count111 = 1
+				' CountYearFields = 2 from position 13 and YearFieldNo = 1 from the last character.
+				' A key of any other shape leaves CountYearFields at 0, and no option is selected.
+				CountYearFields = 1
 			ElseIf Len(rhs) = Len("BIRTHYEARCNT") + 2 Then 
-				Count111 = CInt(Mid(rhs, Len("BIRTHYEARCNT") + 1, 1))
-				Count112 = CInt(Right(rhs, 1))
+				CountYearFields = CInt(Mid(rhs, Len("BIRTHYEARCNT") + 1, 1))
+				YearFieldNo = CInt(Right(rhs, 1))
 			End If
 			
-			Select Case Count111
+			Select Case CountYearFields
 				Case 1
 					'生年月日セレクトの場合、セレクト項目の長さチェック
 					intLen = Len(Trim(objTarget.Item(2).innerHTML))
@@ -268,7 +261,7 @@ Partial Friend Class clsHTMLItems
 							Call FillSelect(doc, lhs, UserInfo.GetUserInfo("BIRTHYEAR"), "", "")
 					End Select
 				Case 2
-					Select Case Count112
+					Select Case YearFieldNo
 						Case 1
 							' When a year is split across two drop-downs, the length of the third
 							' option's text picks the part. For the first drop-down, one character
@@ -289,39 +282,39 @@ Partial Friend Class clsHTMLItems
 							End Select
 					End Select
 				Case 3
-					If Count112 = 1 Then
+					If YearFieldNo = 1 Then
 					Else
-						Call FillSelect(doc, lhs, UserInfo.GetUserInfo("BIRTHYEAR" & CStr(Count112 + 1)), "", "")
+						Call FillSelect(doc, lhs, UserInfo.GetUserInfo("BIRTHYEAR" & CStr(YearFieldNo + 1)), "", "")
 					End If
 				Case 4
-					Call FillSelect(doc, lhs, UserInfo.GetUserInfo("BIRTHYEAR" & CStr(Count112)), "", "")
+					Call FillSelect(doc, lhs, UserInfo.GetUserInfo("BIRTHYEAR" & CStr(YearFieldNo)), "", "")
 			End Select
 		ElseIf strTagName = "SELECT" And boolYearJapan Then
 			
 			' 生年月日セレクトの場合
 			If rhs = "BIRTHYEARCNT" Then
-				Count111 = 1
+				CountYearFields = 1
 			ElseIf Len(rhs) = Len("BIRTHYEARCNT") + 2 Then 
 				' The era branch reads the same two digits after the BIRTHYEARCNT prefix, so
 				' BIRTHYEARCNT21 gives 2 and 1.
-				Count111 = CInt(Mid(rhs, Len("BIRTHYEARCNT") + 1, 1))
-				Count112 = CInt(Right(rhs, 1))
+				CountYearFields = CInt(Mid(rhs, Len("BIRTHYEARCNT") + 1, 1))
+				YearFieldNo = CInt(Right(rhs, 1))
 			End If
 			
-			Select Case Count111
+			Select Case CountYearFields
 				Case 1
 					Call FillSelect(doc, lhs, strVal, "", "")
 				Case 2
-					If Count112 = 1 Then
+					If YearFieldNo = 1 Then
 						' A two-digit era year is split across two drop-downs. Era year 5 selects
 						' 0 and 5, and era year 15 selects 1 and 5.
 						If Len(strVal) = 1 Then
 							Call FillSelect(doc, lhs, CStr(0), "", "")
 						Else
-							Call FillSelect(doc, lhs, Left(CStr(strVal), 1), "", "")
+							Call FillSelect(doc, lhs, Left(strVal, 1), "", "")
 						End If
 					Else
-						Call FillSelect(doc, lhs, Right(CStr(strVal), 1), "", "")
+						Call FillSelect(doc, lhs, Right(strVal, 1), "", "")
 					End If
 			End Select
 		ElseIf strTagName <> "" Then 
@@ -343,7 +336,6 @@ Partial Friend Class clsHTMLItems
 		Dim strType As String
 		Dim strVal As String
 		
-		Dim strTarg As Object
 		Dim strYear As String
 		
 		strType = ""
@@ -353,8 +345,7 @@ Partial Friend Class clsHTMLItems
 		
 		On Error Resume Next
 		
-		strTarg = lhs
-		objTarget = GetDocItem(doc, strTarg)
+		objTarget = GetDocItem(doc, lhs)
 		
 		strTagName = objTarget.tagName
 		If strTagName = "INPUT" Or strTagName = "TEXTAREA" Then
