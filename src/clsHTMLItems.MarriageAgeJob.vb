@@ -48,7 +48,6 @@ Partial Friend Class clsHTMLItems
         If ss < 2 Then Return False
 		
 		Dim postHTMLj As String
-		postHTMLj = ""
         postHTMLj = CStr(objs(i).outerhtml)
         ' 既婚を指している場合
         If InstrMulti(postHTMLj, New String() {"既婚,している,有"}) > 0 Then
@@ -97,9 +96,7 @@ Partial Friend Class clsHTMLItems
         Dim strType As String
 		For j = i To se
 			
-            EL = Nothing
             EL = objs.item(j)
-            strType = ""
             strType = EL.GetType().ToString()
             ' Tables, anchors and hidden inputs are skipped. This keeps the first and last entries
             ' of col on the two visible choices.

@@ -435,7 +435,6 @@ ERR_mblnlSelectOption:
             Exit Function
         End If
 
-        strHTML = ""
         strHTML = objs(intStartUp).outerhtml
 
         ' Whichever of 男 and 女 appears first in the first element's HTML is treated as the first
@@ -526,9 +525,7 @@ ERR_mblnlSelectOption:
 
         colStatusObjects = New Collection
         For intCnt = intStartUp To intEndIndex
-            obj = Nothing
             obj = objs.item(intCnt)
-            strObjectType = ""
             strObjectType = obj.GetType.ToString
             ' Tables, anchors and hidden inputs are left out so that Item(1) and Item(2) are the
             ' first two fillable elements.

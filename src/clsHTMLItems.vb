@@ -64,7 +64,6 @@ Partial Friend Class clsHTMLItems
         boolYearJapan = False
         boolAgeFound = False
 
-        colToken = Nothing
         colToken = New Collection
         ' Blocks stays Nothing until MakeBlocks builds it; the block passes must not run in
         ' between.
@@ -457,7 +456,6 @@ Partial Friend Class clsHTMLItems
             ' block.
             col.Remove(col.Count)
         End If
-        colToken = Nothing
         colToken = col
     End Sub
     ''''for new algorhythm''
@@ -540,7 +538,6 @@ Partial Friend Class clsHTMLItems
             ' Only the last block is tested: a trailing block without any tag is dropped.
             col.Remove(col.Count)
         End If
-        Blocks = Nothing
         Blocks = col
     End Sub
     Public Sub DivideBlock()
@@ -664,7 +661,6 @@ Partial Friend Class clsHTMLItems
         Dim tk As String
         Sweep()
         ''''''
-        Blocks = Nothing
         Blocks = New Collection
         ''''
         tk = ""
