@@ -1485,7 +1485,7 @@ errFixed:
         If resAntiKeywordCheck(typeEmail) > 0 Then
             ' agenda is lowercased only here, after the anti scores were taken, so this test also
             ' matches an upper-case PC.
-            If InstrMulti(agenda, "pc,ｐｃ") > 0 Then
+            If InstrMulti(agenda, Dic.PC_WORDS_C) > 0 Then
                 If InstrMulti(agenda, "または", "又は") > 0 Then
                     If InstrMulti(agenda, "携帯") > 0 Then
                         resAntiKeywordCheck(typeEmail) = 0
@@ -2119,7 +2119,7 @@ AddOne:
         Dim allText As String = GetAllText()
 
         ' A re-entry word anywhere in the block's text returns True before the tags are looked at.
-        If InstrMulti(allText, "連絡先,もう,確認,再度,再び,再入力") > 0 Then
+        If InstrMulti(allText, Dic.CONFIRM_WORDS_C) > 0 Then
             Return True
         End If
 
@@ -2165,7 +2165,7 @@ AddOne:
 
         Dim allText As String = GetAllText()
 
-        If InstrMulti(allText, "連絡先,もう,確認,再度,再び,再入力") <= 0 Then
+        If InstrMulti(allText, Dic.CONFIRM_WORDS_C) <= 0 Then
             Return False
         End If
 

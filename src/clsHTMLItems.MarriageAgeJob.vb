@@ -26,9 +26,9 @@ Partial Friend Class clsHTMLItems
         ' choices whose order decides which one to check.
         If TypeName(objs) = "HTMLSelectElementClass" Then
             If vblnMarriage Then
-                Return SelectOptionMulti(objs, New String() {"既婚,している,有"})
+                Return SelectOptionMulti(objs, New String() {Dic.MARRIAGE_TRUE_WORDS_C})
             Else
-                Return SelectOptionMulti(objs, New String() {"未婚,独身,していない,無"})
+                Return SelectOptionMulti(objs, New String() {Dic.MARRIAGE_FALSE_WORDS_C})
             End If
         ElseIf TypeName(objs) = "Collection" Then
             ' A VB Collection is 1-based, so the scan runs 1..Count. A DOM collection is 0-based,
@@ -50,10 +50,10 @@ Partial Friend Class clsHTMLItems
 		Dim postHTMLj As String
         postHTMLj = CStr(objs(i).outerhtml)
         ' 既婚を指している場合
-        If InstrMulti(postHTMLj, New String() {"既婚,している,有"}) > 0 Then
+        If InstrMulti(postHTMLj, New String() {Dic.MARRIAGE_TRUE_WORDS_C}) > 0 Then
             Marriage = True
             ' 未婚を指している場合
-        ElseIf InstrMulti(postHTMLj, New String() {"未婚,独身,していない,無"}) > 0 Then
+        ElseIf InstrMulti(postHTMLj, New String() {Dic.MARRIAGE_FALSE_WORDS_C}) > 0 Then
             Marriage = False
             ' どちらでもない場合：親要素の文言で判定する
         Else
@@ -66,8 +66,8 @@ Partial Friend Class clsHTMLItems
                 ' both a married and a single word.
                 For ii = 1 To 5
                     msg = EL.innerHTML
-                    msgm = CInt(InstrMulti(msg, New String() {"既婚,している,有"}))
-                    msgu = CInt(InstrMulti(msg, New String() {"未婚,独身,していない,無"}))
+                    msgm = CInt(InstrMulti(msg, New String() {Dic.MARRIAGE_TRUE_WORDS_C}))
+                    msgu = CInt(InstrMulti(msg, New String() {Dic.MARRIAGE_FALSE_WORDS_C}))
                     If msgm > 0 And msgu > 0 Then
                         Exit For
                     End If

@@ -1023,9 +1023,9 @@ errhandler:
             ' Yields a comma-separated list of several wordings rather than one value.
             Case "MARRIAGE"
                 If Marriage = True Then
-                    val_Renamed = val_Renamed & "既婚,している,有"
+                    val_Renamed = val_Renamed & Dic.MARRIAGE_TRUE_WORDS_C
                 Else
-                    val_Renamed = val_Renamed & "未婚,独身,していない,無"
+                    val_Renamed = val_Renamed & Dic.MARRIAGE_FALSE_WORDS_C
                 End If
             Case "ID"
                 val_Renamed = val_Renamed & ID

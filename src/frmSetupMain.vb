@@ -396,12 +396,12 @@ Partial Friend Class frmSetupMain
 		cmbMarriage.Items.Add("既婚")
 		cmbMarriage.SelectedIndex = 0
 		
-		For Each Item In "その他,会社員,会社役員,団体職員,団体役員,公務員,医師,弁護士,会計士,税理士,教師,医療,獣医,栄養士,コンサルタント,会社経営,自営,農業,林業,魚業,自由業,芸術,主婦,主夫,学生,派遣,アルバイト,パート,ボランティア,家事手伝い,無職".Split(","c)
+		For Each Item In Dic.JOB1_WORDS.Split(","c)
 			cmbJob1.Items.Add(Item)
 		Next
 		cmbJob1.SelectedIndex = 0
 		
-		For Each Item In "管理,研究職,技術職,営業職,事務職,生産職,販売職,金融業,経理,広告,サービス,デザイン,マスコミ,マーケティング".Split(","c)
+		For Each Item In Dic.JOB2_WORDS.Split(","c)
 			cmbJob2.Items.Add(Item)
 		Next
 		cmbJob2.SelectedIndex = 0
