@@ -511,14 +511,14 @@ Module Module1
         Dic.gsubInitDic()
 
         'プロファイル初期設定
-        msunInitProfile()
+        msubInitProfile()
 
         Call msubInitJobExamples()
 
 
         Dim tdA As Thread
 
-        ' The version check starts after Dic.gsubInitDic and msunInitProfile, because it reads
+        ' The version check starts after Dic.gsubInitDic and msubInitProfile, because it reads
         ' registry settings through GetRegData.
         tdA = New Thread(AddressOf msubCheckLatestVersion)
         tdA.Start()
@@ -821,13 +821,13 @@ Done:
     End Property
 #End Region
 
-#Region "msunInitProfile: プロファイル初期設定"
+#Region "msubInitProfile: プロファイル初期設定"
     ''' <summary>
     ''' On the first run, copies the userdata.ini and system.ini templates from the program folder
     ''' into a per-machine folder under CommonApplicationData. Existing copies are never
     ''' overwritten.
     ''' </summary>
-    Private Sub msunInitProfile()
+    Private Sub msubInitProfile()
         Try
             Dim strUserDataIniFileName_Template As String
             Dim strSystemIniFileName_Template As String
