@@ -143,13 +143,13 @@ Partial Class clsHTMLItems
             Next
         End If
 
-    Exit_StoPrefectures:
+    Exit_SelectOption:
         ' Every error lands here through Resume, so failure of any late-bound call yields False.
         SelectOption = False
         Exit Function
 
     ERR_SelectOption:
-        Resume Exit_StoPrefectures
+        Resume Exit_SelectOption
 
     End Function
 
@@ -276,7 +276,7 @@ Partial Class clsHTMLItems
             Next
         End If
 
-Exit_StoPrefectures:
+Exit_mblnSelectOption:
         Return False
 
 ' Any error in parsing or assignment returns False.
@@ -397,7 +397,7 @@ ERR_mblnlSelectOption:
     Private Function SelectSexByOrder(ByRef objs As Object, ByRef Sex As String) As Boolean
         '「1.男性」「2.女性」という選択肢の順を利用
         '階層が深い
-        On Error GoTo ExitSelplanet
+        On Error GoTo Exit_SelectSexByOrder
 
 
         Dim strHTML As String
@@ -535,7 +535,7 @@ ERR_mblnlSelectOption:
         Next
 
         ' If fewer than two elements remain, Item raises an error and the function returns False
-        ' through ExitSelplanet.
+        ' through Exit_SelectSexByOrder.
         If blnReverse Then
             obj = colStatusObjects.Item(1)
         Else
@@ -546,7 +546,7 @@ ERR_mblnlSelectOption:
 
         Return True
 
-ExitSelplanet:
+Exit_SelectSexByOrder:
         Exit Function
     End Function
     Private Function mblnSelectHTMLSelectElementClass(ByVal vobjSelectElement As mshtml.HTMLSelectElement, ByVal ParamArray vstrValues() As String) As Boolean
